@@ -1,0 +1,57 @@
+Partial Class FrmVerwaltungTSE
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents AdminStatusCheckBox As CheckBox
+    Friend WithEvents Splitter1 As Splitter
+    Friend WithEvents JsonLogPanel As Panel
+    Friend WithEvents MeldungenTextBox As TextBox
+    Friend WithEvents GetLimitsPanel As Panel
+    Friend WithEvents GetLimitsResponseBindingSource As BindingSource
+    Friend WithEvents BtnGtLimits As Button
+    Friend WithEvents FullTextBox2 As TextBox
+    Friend WithEvents NearFullTextBox2 As TextBox
+    Friend WithEvents FullTextBox1 As TextBox
+    Friend WithEvents NearFullTextBox1 As TextBox
+    Friend WithEvents FullTextBox As TextBox
+    Friend WithEvents NearFullTextBox As TextBox
+    Friend WithEvents StatusTextBox4 As TextBox
+    Friend WithEvents ChangePasswordAdminPanel As Panel
+    Friend WithEvents BtnShowOldAdminPW As Button
+    Friend WithEvents LblOldPasswordAdmin As Label
+    Friend WithEvents TxtOldPasswordAdmin As TextBox
+    Friend WithEvents BtnChangePasswordAdmin As Button
+    Friend WithEvents BtnShowNewAdminPW As Button
+    Friend WithEvents LblNewPasswordAdmin As Label
+    Friend WithEvents TxtNewPasswordAdmin As TextBox
+    Friend WithEvents BtnShowRepAdminPW As Button
+    Friend WithEvents LblRepPasswordAdmin As Label
+    Friend WithEvents TxtRepPasswordAdmin As TextBox
+    Friend WithEvents ChangePasswordTimeAdminPanel As Panel
+    Friend WithEvents BtnShowRepTimeAdminPW As Button
+    Friend WithEvents LblRepPasswordTimeAdmin As Label
+    Friend WithEvents TxtRepPasswordTimeAdmin As TextBox
+    Friend WithEvents BtnShowNewTimeAdminPW As Button
+    Friend WithEvents LblNewPasswordTimeAdmin As Label
+    Friend WithEvents TxtNewPasswordTimeAdmin As TextBox
+    Friend WithEvents BtnShowOldTimeAdminPW As Button
+    Friend WithEvents LblOldPasswordTimeAdmin As Label
+    Friend WithEvents TxtOldPasswordTimeAdmin As TextBox
+    Friend WithEvents BtnChangePasswordTimeAdmin As Button
+    Friend WithEvents TxtPasswordAdminStatus As TextBox
+    Friend WithEvents LblPasswordAdminStatus As Label
+    Friend WithEvents TxtPasswordTimeAdminStatus As TextBox
+    Friend WithEvents LblPasswordTimeAdminStatus As Label
+    Friend WithEvents RegisterCIientIDPanel As Panel
+    Friend WithEvents BtnRegisterClientID As Button
+    Friend WithEvents DeInitializePanel As Panel
+    Friend WithEvents TxtTSEDeinitializeStatus As TextBox
+    Friend WithEvents LblTSEDeinitializeStatus As Label
+    Friend WithEvents BtnDeinitialize As Button
+    Friend WithEvents InitializePanel As Panel
+    Friend WithEvents TxtTSEInitializeStatus As TextBox
+    Friend WithEvents LblTSEInitializeStatus As Label
+    Friend WithEvents BtnInitialize As Button
+    Friend WithEvents MaxNumberOfClientsTextBox As TextBox
+    Friend WithEvents MaxNumberOfOpenTransactionsTextBox As TextBox
+    Friend WithEvents UpdateTimeIntervalTextBox As TextBox
+End Class

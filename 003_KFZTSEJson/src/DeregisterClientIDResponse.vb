@@ -1,0 +1,34 @@
+Imports Newtonsoft.Json
+
+''' <summary>
+''' Command and Status only, declared here rather than inherited from CommandBase.
+''' </summary>
+<JsonObject(MemberSerialization.OptIn)>
+Public Class DeregisterClientIDResponse
+
+    ' Executed Command
+    Private _Command As String
+    <JsonProperty("Command")>
+    Public Property Command As String
+        Get
+            Return _Command
+        End Get
+        Set(ByVal value As String)
+            _Command = value
+        End Set
+    End Property
+
+    Private _Status As String
+    <JsonProperty("Status")>
+    Public Property Status As String
+        Get
+            Return _Status
+        End Get
+        Set(ByVal value As String)
+            _Status = value
+        End Set
+    End Property
+
+    Public Sub New()
+    End Sub
+End Class

@@ -1,0 +1,10 @@
+Imports Newtonsoft.Json
+
+''' <summary>
+''' Has the same keys as CancelRequest; only the Command value separates it on the wire.
+''' </summary>
+<JsonObject(MemberSerialization.OptIn)>
+Public Class GetPaymentRequest
+    Inherits CancelRequest
+
+End Class

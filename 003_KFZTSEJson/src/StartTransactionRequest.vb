@@ -1,0 +1,9 @@
+Imports Newtonsoft.Json
+
+''' <summary>
+''' Has no fields of its own and writes the CancelRequest keys unchanged.
+''' </summary>
+<JsonObject(MemberSerialization.OptIn)>
+Public Class StartTransactionRequest
+    Inherits CancelRequest
+End Class

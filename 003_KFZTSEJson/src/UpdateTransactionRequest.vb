@@ -1,0 +1,67 @@
+Imports System
+Imports Newtonsoft.Json
+
+''' <summary>
+''' UpdateTransaction
+''' </summary>
+<JsonObject(MemberSerialization.OptIn)>
+Public Class UpdateTransactionRequest
+
+  ''' <remarks>immer "UpdateTransaction"</remarks>
+  <JsonProperty("Command")>
+  Public Property Command As String
+
+  ''' <summary>
+  ''' UserID oder Print-Client-ID, um zu identfizieren, wer startTransaction aufgerufen hat. 
+  ''' Optional; max. 300 Zeichen
+  ''' </summary>
+  <JsonProperty("ClientID")>
+  Public Property ClientID As String
+
+  ''' <summary>
+  ''' Nummer der Transation, die von vorher mittels 'StartTransaction$' oder 'finishTransaction$' 
+  ''' zurückgegeben wurde. Falls diese Nummer nicht übereinstimmt, ist die gesamte
+  ''' Kommunikation ungültig. 
+  ''' </summary>
+  <JsonProperty("TransactionNumber")>
+  Public Property TransactionNumber As Integer
+
+  ''' <summary>
+  ''' Energiebedarf eines Prozesses oder Blockheizkraftwerk oder Sockelsteuerung A/B: 
+  ''' Da die Energieverbrauchsdaten besonders sensibel sind, können diese Verbrauchsdaten dazu
+  ''' führen, dass das Lebensverhalten einer natürlichen Person erkennbar wird viii. Daher sollten sich die Verbrauchsdaten aggregiert, d.h. auf Tagesbasis keine Rückschlüsse auf die Daten einer natürlichen Person zulassen. 
+  ''' Tagesabgabe von Energiemengen aus einer Tankstelle (z.B. Treibstoff oder Strom)„pro-TageinZapfsäule“:
+  ''' Diese Daten werden wohl meistens nicht den Rückschluss auf bestimmte Verkaufstransaktionen einer bestimmten natürlichen Person zulassen. Daher sollen uns diese Daten unbeschränkt geliefert und gespeichert werden.
+  ''' Einsatz von Hilfsstoffen: z.B. die Menge von Waschmittel, Reinigungsmittel in einem Prozess: Diese Daten sollen grds. unbeschränkt gespeichert werden. 
+  ''' 
+  ''' bezogene Energiemenge, seit Inbetriebnahme des Zählers     kWHxxxxx
+  ''' bezogene Energiemenge, seit letzter Abrechnung             kWHxxxxx
+  ''' bezogene Energiemenge, aktueller Monat kWH                 kWHxxxxx
+  ''' bezogene Energiemenge, vorheriger Monat kWH                kWHxxxxx
+  ''' 
+  ''' verbrauchter Treibstoff, seit Inbetriebnahme des Zählers   Dxxxxxx
+  ''' verbrauchter Treibstoff, seit letzter Abrechnung           D xxxxxx
+  ''' verbrauchter Treibstoff aktueller Monat                    D xxxxxx
+  ''' verbrauchter Treibstoff, vorheriger Monat                  D xxxxxx
+  ''' 
+  ''' Waschmittel, seit Inbetriebnahme des Zählers               WM xxxxxx
+  ''' Waschmittel, seit letzter Abrechnung                       WM xxxxxx
+  ''' Waschmittel aktueller Monat                                WM xxxxxx
+  ''' Waschmittel, vorheriger Monat                              WM xxxxxx
+  ''' 
+  ''' </summary>
+  <JsonProperty("Typ")>
+  Public Property Typ As String
+  ''' <summary>
+  ''' The same rules as in StartTransactionRequest apply: under OptIn only attributed members are
+  ''' serialized, and Data is passed through without checks. TransactionNumber above is an Integer,
+  ''' so an unset value goes out as 0 rather than being left out. Its summary says a number that
+  ''' does not match the one returned earlier makes the whole exchange invalid, so it has to come
+  ''' from the preceding StartTransactionResponse.
+  ''' </summary>
+  <JsonProperty("Data")>
+  Public Property Data As String
+  ''' <remarks>immer "&lt;PASSWORD&gt;"</remarks>
+  <JsonProperty("Password")>
+  Public Property Password As String
+End Class
