@@ -99,11 +99,10 @@ Public Class SelfTestStatus
     Public Property EventSelfTestStatus As String
        
     ''' <summary>
-    ''' The JSON key "SelfTestStatus" maps to SelfTestStatusValue, so the property name and the
-    ''' class name stay distinct. SignatureStatus and MemoryStatus use the same pattern.
+    ''' The property carries the name of its JSON key, as in SignatureStatus and MemoryStatus.
     ''' </summary>
     <Newtonsoft.Json.JsonProperty("SelfTestStatus")>
-    Public Property SelfTestStatusValue As String
+    Public Property SelfTestStatus As String
     
 End Class
 
@@ -115,7 +114,7 @@ Public Class SignatureStatus
     Public Property EventSignatureStatus As String
        
     <Newtonsoft.Json.JsonProperty("SignatureStatus")>
-    Public Property SignatureStatusValue As String
+    Public Property SignatureStatus As String
     
 End Class
 
@@ -127,7 +126,7 @@ Public Class MemoryStatus
     Public Property EventMemoryStatus As String
        
     <Newtonsoft.Json.JsonProperty("MemoryStatus")>
-    Public Property MemoryStatusValue As String
+    Public Property MemoryStatus As String
     
 End Class
 
@@ -229,12 +228,9 @@ Public Class ExportRemoveStatus
 End Class
 
 REM - API Class : RegisterClientIDRequest
-<Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn)> _
-Public Class RegisterClientIDRequest
+<Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn, ItemNullValueHandling:=Newtonsoft.Json.NullValueHandling.Ignore)> _
+Partial Public Class RegisterClientIDRequest
 
-    <Newtonsoft.Json.JsonProperty("Command")>
-    Public Property Command As String
-       
     <Newtonsoft.Json.JsonProperty("ClientID")>
     Public Property ClientID As String
        
@@ -249,7 +245,7 @@ End Class
 
 REM - API Class : RegisterClientIDResponse
 <Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn)> _
-Public Class RegisterClientIDResponse
+Partial Public Class RegisterClientIDResponse
 
     <Newtonsoft.Json.JsonProperty("Command")>
     Public Property Command As String

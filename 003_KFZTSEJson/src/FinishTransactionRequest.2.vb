@@ -1,11 +1,7 @@
 Imports Newtonsoft.Json
 
-<JsonObject(MemberSerialization.OptIn)>
-Public Class FinishTransactionRequest
-    <JsonProperty("Command")>
-    Public Property Command As String
-    <JsonProperty("ClientID")>
-    Public Property ClientID As String
+<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
+Partial Public Class FinishTransactionRequest
     <JsonProperty("TransactionNumber")>
     Public Property TransactionNumber As Integer
     ''' <summary>

@@ -1,9 +1,8 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Has the same keys as CancelRequest; only the Command value can tell it apart on the wire.
+''' Takes Command and ClientID from CancelRequest; the rest of the class is in FinishTransactionRequest.2.vb.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class FinishTransactionRequest
+Partial Public Class FinishTransactionRequest
     Inherits CancelRequest
 End Class

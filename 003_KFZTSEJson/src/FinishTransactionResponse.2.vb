@@ -1,11 +1,7 @@
 Imports Newtonsoft.Json
 
 <JsonObject(MemberSerialization.OptIn)>
-Public Class FinishTransactionResponse
-    <JsonProperty("Command")>
-    Public Property Command As String
-    <JsonProperty("Status")>
-    Public Property Status As String
+Partial Public Class FinishTransactionResponse
     ''' <summary>
     ''' Signed Integer: 0 when absent; a counter above Integer.MaxValue fails deserialization.
     ''' </summary>

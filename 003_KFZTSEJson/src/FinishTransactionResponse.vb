@@ -3,8 +3,7 @@ Imports Newtonsoft.Json
 ''' <summary>
 ''' Does not inherit StartTransactionResponse, so it has no Time or TSETime keys.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class FinishTransactionResponse
+Partial Public Class FinishTransactionResponse
     Protected _Command As String
     <JsonProperty("Command")>
     Public Property Command As String

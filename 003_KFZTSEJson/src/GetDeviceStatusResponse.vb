@@ -1,30 +1,6 @@
 Imports Newtonsoft.Json
 
-<JsonObject(MemberSerialization.OptIn)>
-Public Class GetDeviceStatusResponse
-    ' Executed Command
-    Protected _Command As String
-    <JsonProperty("Command")>
-    Public Property Command As String
-        Get
-            Return _Command
-        End Get
-        Set(ByVal value As String)
-            _Command = value
-        End Set
-    End Property
-
-    Protected _Status As String
-    <JsonProperty("Status")>
-    Public Property Status As String
-        Get
-            Return _Status
-        End Get
-        Set(ByVal value As String)
-            _Status = value
-        End Set
-    End Property
-
+Partial Public Class GetDeviceStatusResponse
     ' Device Status
     Protected _State As String
     ''' <summary>

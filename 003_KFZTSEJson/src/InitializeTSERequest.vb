@@ -1,9 +1,8 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Serializes Command and Id, the same keys as RegisterClientIdRequest.
+''' Takes Command and Password from RegisterClientIdRequest; Description is in gartedorFiskal_c_DataContracts.vb.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class InitializeTSERequest
+Partial Public Class InitializeTSERequest
     Inherits RegisterClientIdRequest
 End Class

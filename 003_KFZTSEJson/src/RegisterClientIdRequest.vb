@@ -4,8 +4,7 @@ Imports Newtonsoft.Json
 ''' Adds Id to the inherited Command. DeregisterClientIDRequest sends its identifier under ClientID
 ''' instead.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class RegisterClientIdRequest
+Partial Public Class RegisterClientIdRequest
     Inherits CommandBase
     Protected _Id As String
     ' Identifer of the cash register

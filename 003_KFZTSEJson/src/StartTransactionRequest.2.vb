@@ -4,19 +4,8 @@ Imports Newtonsoft.Json
 ''' <summary>
 ''' StartTransaction
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class StartTransactionRequest
-
-  ''' <remarks>immer "StartTransaction"</remarks>
-  <JsonProperty("Command")>
-  Public Property Command As String
-
-  ''' <summary>
-  ''' UserID oder Print-Client-ID, um zu identfizieren, wer startTransaction aufgerufen hat. 
-  ''' Optional; max. 300 Zeichen
-  ''' </summary>
-  <JsonProperty("ClientID")>
-  Public Property ClientID As String
+<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
+Partial Public Class StartTransactionRequest
 
   ''' <summary>
   ''' Energiebedarf eines Prozesses oder Blockheizkraftwerk oder Sockelsteuerung A/B: 

@@ -1,9 +1,8 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Has no fields of its own and writes the CancelRequest keys unchanged.
+''' Takes Command and ClientID from CancelRequest; the rest of the class is in StartTransactionRequest.2.vb.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class StartTransactionRequest
+Partial Public Class StartTransactionRequest
     Inherits CancelRequest
 End Class

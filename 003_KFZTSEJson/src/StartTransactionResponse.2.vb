@@ -2,17 +2,7 @@
 ''' StartTransaction
 ''' </summary>
 <Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn)>
-Public Class StartTransactionResponse
-  ''' <remarks>immer "StartTransaction"</remarks>
-  <Newtonsoft.Json.JsonProperty("Command")>
-  Public Property Command As String
-
-  ''' <summary>
-  ''' Status der StartTransaction
-  ''' </summary>
-  <Newtonsoft.Json.JsonProperty("Status")>
-  Public Property Status As String
-
+Partial Public Class StartTransactionResponse
   ''' <summary>
   ''' Nummer der TransactionNummer´,die bei jedem StartTransaction randomisiert und endlich an die Anwendung übergeben wird. Maximale Verwendung innerhalb von 24 Stunden.
   ''' </summary>

@@ -4,8 +4,7 @@ Imports Newtonsoft.Json
 ''' Base for DefaultTseStartTransactionResponse and TseStartTransactionResponse. It has no explicit
 ''' constructor, so VB supplies a public parameterless one for deserialization.
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn)>
-Public Class StartTransactionResponse
+Partial Public Class StartTransactionResponse
 
     ' Executed Command
     Protected _Command As String

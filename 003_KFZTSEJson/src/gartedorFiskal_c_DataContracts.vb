@@ -238,7 +238,7 @@ End Class
 ''' value-type members inside them fall back to 0.
 ''' </summary>
 <JsonObject(MemberSerialization.OptIn)>
-Public Class GetDeviceStatusResponse
+Partial Public Class GetDeviceStatusResponse
     ''' <summary>
     ''' Command and Status are kept as raw strings, so any value the device sends is accepted
     ''' without checking.
@@ -688,22 +688,8 @@ Public Property SupportedCommands() As String()
     End Property
 End Class
 
-<JsonObject(MemberSerialization.OptIn)>
-Public Class InitializeTSERequest
-    ''' <summary>
-    ''' Under default settings a Command left as Nothing is still written, as "Command": null.
-    ''' </summary>
-    Private _Command As String
-<JsonProperty("Command")>
-Public Property Command() As String
-        Get
-            Return _Command
-        End Get
-        Set(value As String)
-            _Command = value
-        End Set
-    End Property
-
+<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
+Partial Public Class InitializeTSERequest
     Private _Description As String
 <JsonProperty("Description")>
 Public Property Description() As String
@@ -714,25 +700,10 @@ Public Property Description() As String
                 _Description = value
             End Set
         End Property
-
-    ''' <summary>
-    ''' Because of OptIn this key is included in the serialized request, so the text produced for
-    ''' this object contains the password as given.
-    ''' </summary>
-    Private _Password As String
-<JsonProperty("Password")>
-Public Property Password() As String
-            Get
-                Return _Password
-            End Get
-            Set(value As String)
-                _Password = value
-            End Set
-        End Property
 End Class
 
 <JsonObject(MemberSerialization.OptIn)>
-Public Class InitializeTSEResponse
+Partial Public Class InitializeTSEResponse
     Private _Command As String
 <JsonProperty("Command")>
 Public Property Command() As String
