@@ -41,6 +41,13 @@ Partial Public Class FrmVerwaltungTSE
 
     Public Sub New()
         InitializeComponent()
+        ' Mono's binding needs an object behind each BindingSource, with a value each bound control
+        ' can take, and resolves one member level only: the nested paths bind through a BindingSource.
+        GetServiceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetServiceInfoResponse With {.ServiceInfo = New KFZTSEJson.ServiceInfo With {.ServiceDate = CStr(DateTimePicker.MinimumDateTime)}}
+        GetDeviceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceInfoResponse With {.DeviceInfo = New KFZTSEJson.DeviceInfo With {.Parameters = New KFZTSEJson.InfoParameters}}
+        GetLimitsResponseBindingSource.DataSource = New KFZTSEJson.GetLimitsResponse With {.Limits = New KFZTSEJson.GetLimits With {.Memory = New KFZTSEJson.GetLimitsMemory, .Signature = New KFZTSEJson.GetLimitSignature, .Certificate = New KFZTSEJson.GetLimitsCertificate}}
+        GetDeviceStatusResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceStatusResponse With {.MFC = New KFZTSEJson.MFC, .Memory = New KFZTSEJson.Memory, .StartedTransactions = New KFZTSEJson.StartedTransactions, .Parameters = New KFZTSEJson.StatusParameters With {.CertificateDate = DateTimePicker.MinimumDateTime}}
+        BindNestedPaths(Me)
     End Sub
 
     'Das Formular überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
@@ -61,5 +68,25 @@ Partial Public Class FrmVerwaltungTSE
     End Sub
 
     'Wird vom Windows Form-Designer benötigt.
+
+    Private Sub BindNestedPaths(parent As Control)
+        Dim nested As New List(Of Binding)
+        CollectNestedBindings(parent, nested)
+        For Each b As Binding In nested
+            b.Control.DataBindings.Remove(b)
+        Next
+        For Each b As Binding In nested
+            Dim path As String = b.BindingMemberInfo.BindingPath
+            Dim dot As Integer = path.IndexOf("."c)
+            b.Control.DataBindings.Add(New Binding(b.PropertyName, New BindingSource(b.DataSource, path.Substring(0, dot)), path.Substring(dot + 1) & "." & b.BindingMemberInfo.BindingField, True))
+        Next
+    End Sub
+
+    Private Sub CollectNestedBindings(parent As Control, nested As List(Of Binding))
+        For Each ctrl As Control In parent.Controls
+            nested.AddRange(ctrl.DataBindings.Cast(Of Binding).Where(Function(b) b.BindingMemberInfo.BindingPath.Contains(".")))
+            CollectNestedBindings(ctrl, nested)
+        Next
+    End Sub
 
 End Class

@@ -85,6 +85,7 @@ Partial Public Class FrmVerwaltungTSE
 
             ' isInLoad is cleared before row 0 is selected, so the SelectionChanged raised by that
             ' selection runs with isInLoad False.
+            DgvFirmen.ClearSelection()
             isInLoad = False
 
             Try
@@ -339,12 +340,14 @@ Partial Public Class FrmVerwaltungTSE
     End Function
 
     Private Sub DgvFirmen_SelectionChanged(sender As Object, e As EventArgs) Handles DgvFirmen.SelectionChanged
+        ' Rows added while the grids are filled at load can raise this before their cells hold values,
+        ' and a click raises it once with the old row deselected and no row selected yet.
+        If isInLoad OrElse DgvFirmen.SelectedRows.Count = 0 Then Exit Sub
         Try
             Dim firma As String
 
             Dim SepChar As Char() = {","c}
 
-            ' With no selected row SelectedRows(0) throws, and the catch below logs it.
             firma = CType(DgvFirmen.SelectedRows(0).Cells(0).Value, String)
 
             If HashSettings.ContainsKey(firma) Then
@@ -374,8 +377,8 @@ Partial Public Class FrmVerwaltungTSE
                 If arrRegClient.Length > 0 Then
                     DgvClientID.Rows.Clear()
                     For Each aclient As String In arrRegClient
-                        ' Every client starts unchecked in the second column.
-                        DgvClientID.Rows.Add(aclient, False)
+                        ' The grid has the one column ClientID.
+                        DgvClientID.Rows.Add(aclient)
                     Next
                 End If
 

@@ -235,6 +235,7 @@ Partial Public Class FrmVerwaltungTSE
                                         If DgvFirmen(0, infr).Value = Firma Then
                                             Dim oRow As DataGridViewRow = DgvFirmen.Rows(infr)
                                             DgvFirmen.Rows.Remove(oRow)
+                                            Exit For
                                         End If
                                     Next
                                 End If

@@ -1682,7 +1682,7 @@ Partial Class FrmVerwaltungTSE
         'DevelopmentTSECheckBox
         '
         Me.DevelopmentTSECheckBox.AutoSize = True
-        Me.DevelopmentTSECheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.GetDeviceStatusResponseBindingSource, "Parameters.DevelopmentTSE", True))
+        Me.DevelopmentTSECheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.GetDeviceStatusResponseBindingSource, "Parameters.DevelopmentTSE", True))
         Me.DevelopmentTSECheckBox.Enabled = False
         Me.DevelopmentTSECheckBox.Location = New System.Drawing.Point(522, 42)
         Me.DevelopmentTSECheckBox.Name = "DevelopmentTSECheckBox"
@@ -1747,7 +1747,7 @@ Partial Class FrmVerwaltungTSE
         'FiscalModeCheckBox
         '
         Me.FiscalModeCheckBox.AutoSize = True
-        Me.FiscalModeCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", Me.GetDeviceStatusResponseBindingSource, "MFC.FiscalMode", True))
+        Me.FiscalModeCheckBox.DataBindings.Add(New System.Windows.Forms.Binding("Checked", Me.GetDeviceStatusResponseBindingSource, "MFC.FiscalMode", True))
         Me.FiscalModeCheckBox.Enabled = False
         Me.FiscalModeCheckBox.Location = New System.Drawing.Point(920, 157)
         Me.FiscalModeCheckBox.Name = "FiscalModeCheckBox"

@@ -1,0 +1,66 @@
+Imports System.IO
+Imports System.Windows.Forms
+
+' Opens the real FrmVerwaltungTSE in the test process (the runner runs from this folder, so
+' Application.StartupPath is where KFZTSE.exe.config sits) and answers its dialogs as a user would.
+Public Module Harness
+    Public ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
+    Private ReadOnly Shipped As String = File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config"))
+
+    ' Puts the shipped config back beside the program, with the given replacements, and no Daten copy.
+    Public Sub ResetConfig(ParamArray replacements As String())
+        Dim text As String = Shipped
+        For i As Integer = 0 To replacements.Length - 2 Step 2
+            text = text.Replace(replacements(i), replacements(i + 1))
+        Next
+        File.WriteAllText(Path.Combine(Here, "KFZTSE.exe.config"), text)
+        If Directory.Exists(Path.Combine(Here, "Daten")) Then File.Delete(Path.Combine(Here, "Daten", "KFZTSE.exe.config"))
+    End Sub
+
+    ' With service, the Setup and Init tabs are brought in as the service does it: Ctrl+Alt+F1 and the password.
+    Public Function OpenForm(Optional service As Boolean = False) As KFZTSE.FrmVerwaltungTSE
+        Dim form As New KFZTSE.FrmVerwaltungTSE
+        form.Show()
+        Application.DoEvents()
+        If service Then
+            Answering(Sub() form.TsmCtrlAltF1.PerformClick(),
+                      Sub(box)
+                          box.Controls.OfType(Of TextBox).First().Text = "$wF"
+                          box.DialogResult = DialogResult.OK
+                      End Sub)
+        End If
+        Return form
+    End Function
+
+    Public Sub Show(form As Form, page As TabPage)
+        DirectCast(page.Parent, TabControl).SelectedTab = page
+        Application.DoEvents()
+    End Sub
+
+    ' Runs action; every dialog it opens is handed to answer (its text and the dialog), which closes it.
+    ' Returns the texts of the dialogs met.
+    Public Function Answering(action As Action, answer As Action(Of Form)) As List(Of String)
+        Dim seen As New List(Of String)
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If TypeOf f IsNot KFZTSE.FrmVerwaltungTSE AndAlso f.Visible Then
+                                           seen.Add(f.Text & " " & String.Join(" ", f.GetType().GetFields(Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Where(Function(x) x.FieldType Is GetType(String)).Select(Function(x) x.GetValue(f))))
+                                           answer(f)
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Return seen
+    End Function
+
+    Public Function Answering(action As Action, result As DialogResult) As List(Of String)
+        Return Answering(action, Sub(f) f.DialogResult = result)
+    End Function
+End Module
