@@ -67,7 +67,7 @@ Public Class FormTests
             Assert.Equal(3, form.DgvFirmen.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
             form.DgvTSEIP(1, 1).Value = ""
             form.DgvTSEIP(2, 1).Value = ""
-            Dim seen = Answering(Sub() form.BtnSaveConfig.PerformClick(), DialogResult.OK)
+            Dim seen = Answering(Sub() Click(form.BtnSaveConfig), DialogResult.OK)
             Assert.Contains(seen, Function(t) t.Contains("Einstellungen gespeichert!"))
             For Each cfg In {daten, Path.Combine(Here, "KFZTSE.exe.config")}
                 Dim text = File.ReadAllText(cfg)
@@ -97,7 +97,7 @@ Public Class FormTests
         ResetConfig()
         Dim form = OpenForm()
         Try
-            Dim seen = Answering(Sub() form.BtnInfoTSE.PerformClick(), DialogResult.OK)
+            Dim seen = Answering(Sub() Click(form.BtnInfoTSE), DialogResult.OK)
             Dim program = Reflection.Assembly.GetEntryAssembly().GetName()
             Assert.Contains(seen, Function(t) t.Contains("Name: ") AndAlso t.Contains("Version: " & program.Version.ToString()))
             Dim press = GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)

@@ -8,6 +8,16 @@ Public Module Harness
     Private ReadOnly Shipped As String = File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config"))
 
     ' Puts the shipped config back beside the program, with the given replacements, and no Daten copy.
+    ' A fresh TSE stand-in on a free port of this machine, for each test that needs one.
+    Public Function StartTSE() As TSEStandIn.TSEServer
+        Return New TSEStandIn.TSEServer(0, Path.Combine(Path.GetTempPath(), "tse-export-" & Guid.NewGuid().ToString("N")))
+    End Function
+
+    ' The shipped config with both companies pointed at the stand-in's port.
+    Public Sub ResetConfig(tse As TSEStandIn.TSEServer, ParamArray replacements As String())
+        ResetConfig({";10001;", ";" & tse.Port & ";"}.Concat(replacements).ToArray())
+    End Sub
+
     Public Sub ResetConfig(ParamArray replacements As String())
         Dim text As String = Shipped
         For i As Integer = 0 To replacements.Length - 2 Step 2
@@ -35,6 +45,21 @@ Public Module Harness
     Public Sub Show(form As Form, page As TabPage)
         DirectCast(page.Parent, TabControl).SelectedTab = page
         Application.DoEvents()
+    End Sub
+
+    ' A user's click on any control: a check box toggles, then its Click handlers run.
+    Public Sub UserClick(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Clicks a button as a user does: on its tab, which is brought to the front first.
+    Public Sub Click(button As Button)
+        Dim page As Control = button.Parent
+        While page IsNot Nothing AndAlso TypeOf page IsNot TabPage
+            page = page.Parent
+        End While
+        If page IsNot Nothing Then Show(button.FindForm(), DirectCast(page, TabPage))
+        button.PerformClick()
     End Sub
 
     ' Runs action; every dialog it opens is handed to answer (its text and the dialog), which closes it.

@@ -41,12 +41,12 @@ Partial Public Class FrmVerwaltungTSE
 
     Public Sub New()
         InitializeComponent()
-        ' Mono's binding needs an object behind each BindingSource, with a value each bound control
-        ' can take, and resolves one member level only: the nested paths bind through a BindingSource.
-        GetServiceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetServiceInfoResponse With {.ServiceInfo = New KFZTSEJson.ServiceInfo With {.ServiceDate = CStr(DateTimePicker.MinimumDateTime)}}
-        GetDeviceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceInfoResponse With {.DeviceInfo = New KFZTSEJson.DeviceInfo With {.Parameters = New KFZTSEJson.InfoParameters}}
-        GetLimitsResponseBindingSource.DataSource = New KFZTSEJson.GetLimitsResponse With {.Limits = New KFZTSEJson.GetLimits With {.Memory = New KFZTSEJson.GetLimitsMemory, .Signature = New KFZTSEJson.GetLimitSignature, .Certificate = New KFZTSEJson.GetLimitsCertificate}}
-        GetDeviceStatusResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceStatusResponse With {.MFC = New KFZTSEJson.MFC, .Memory = New KFZTSEJson.Memory, .StartedTransactions = New KFZTSEJson.StartedTransactions, .Parameters = New KFZTSEJson.StatusParameters With {.CertificateDate = DateTimePicker.MinimumDateTime}}
+        ' Mono's binding needs an object behind each BindingSource and follows no member path to a
+        ' new object: the bindings with a path take the whole reply and read their member from it.
+        GetServiceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetServiceInfoResponse
+        GetDeviceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceInfoResponse
+        GetLimitsResponseBindingSource.DataSource = New KFZTSEJson.GetLimitsResponse
+        GetDeviceStatusResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceStatusResponse
         BindNestedPaths(Me)
     End Sub
 
@@ -76,15 +76,24 @@ Partial Public Class FrmVerwaltungTSE
             b.Control.DataBindings.Remove(b)
         Next
         For Each b As Binding In nested
-            Dim path As String = b.BindingMemberInfo.BindingPath
-            Dim dot As Integer = path.IndexOf("."c)
-            b.Control.DataBindings.Add(New Binding(b.PropertyName, New BindingSource(b.DataSource, path.Substring(0, dot)), path.Substring(dot + 1) & "." & b.BindingMemberInfo.BindingField, True))
+            Dim path As String() = b.BindingMemberInfo.BindingMember.Split("."c)
+            Dim bound As New Binding(b.PropertyName, b.DataSource, "", True, DataSourceUpdateMode.Never)
+            AddHandler bound.Format, Sub(sender As Object, e As ConvertEventArgs)
+                                         Dim value As Object = e.Value
+                                         For Each member As String In path
+                                             If value IsNot Nothing Then value = CallByName(value, member, CallType.Get)
+                                         Next
+                                         ' A member the reply leaves out shows empty; MinimumDateTime is a picker's empty value.
+                                         If value Is Nothing Then value = If(e.DesiredType Is GetType(Date), DateTimePicker.MinimumDateTime, If(e.DesiredType.IsValueType, Activator.CreateInstance(e.DesiredType), ""))
+                                         e.Value = Convert.ChangeType(value, e.DesiredType)
+                                     End Sub
+            b.Control.DataBindings.Add(bound)
         Next
     End Sub
 
     Private Sub CollectNestedBindings(parent As Control, nested As List(Of Binding))
         For Each ctrl As Control In parent.Controls
-            nested.AddRange(ctrl.DataBindings.Cast(Of Binding).Where(Function(b) b.BindingMemberInfo.BindingPath.Contains(".")))
+            nested.AddRange(ctrl.DataBindings.Cast(Of Binding).Where(Function(b) b.BindingMemberInfo.BindingPath <> ""))
             CollectNestedBindings(ctrl, nested)
         Next
     End Sub

@@ -1078,7 +1078,6 @@ Partial Class FrmVerwaltungTSE
         '
         'ExportAllFileNameTextBox
         '
-        Me.ExportAllFileNameTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.GetServiceInfoResponseBindingSource, "ServiceInfo.Build", True))
         Me.ExportAllFileNameTextBox.Location = New System.Drawing.Point(160, 171)
         Me.ExportAllFileNameTextBox.Name = "ExportAllFileNameTextBox"
         Me.ExportAllFileNameTextBox.Size = New System.Drawing.Size(239, 23)
