@@ -146,6 +146,7 @@ Public Class TSEDevice
                     reply("Signature") = Sign(SerialNumber & "|" & Counter & "|" & logTime & "|" & data)
                     reply("LogTime") = logTime
                     Log.Append(cmd & ";" & client & ";" & number & ";" & Counter & ";" & logTime & ";" & data & vbLf)
+                    If MemoryState() <> "ok" Then lines.Add(New JObject From {{"Event", "MemoryStatus"}, {"MemoryStatus", MemoryState()}})
                 Case "Export"
                     If Not TimeSet Then Return fail(-5019, "time not set")
                     If req("ExportRemove") IsNot Nothing AndAlso Not admin Then Return fail(-5023, "user not authenticated")
