@@ -692,6 +692,9 @@ Partial Public Class FrmVerwaltungTSE
             SendReceive.DisconnectTSE()
 
             Dim AllClientIds As String = ""
+            For Each row As DataGridViewRow In DgvClientID.Rows
+                If row.Cells(0).Value IsNot Nothing Then AllClientIds = AllClientIds & CType(row.Cells(0).Value, String).Trim & " "
+            Next
 
             If AllClientIds.Trim <> "" Then
                 AllClientIds = AllClientIds.Trim.Replace(" "c, ","c)
