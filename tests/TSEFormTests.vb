@@ -63,18 +63,13 @@ Public Class TSEFormTests
 
     <Fact>
     Public Sub NoTSEIsReportedAndThePanelStaysRed()
-        Dim tse = StartTSE()
-        ResetConfig(tse)
+        Dim port = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        port.Start()
+        Dim free = CType(port.LocalEndpoint, Net.IPEndPoint).Port
+        port.Stop()
+        ResetConfig(";10001;", ";" & free & ";")
         Dim form = OpenForm()
         Try
-            form.DgvTSEIP.Rows.Clear()
-            Dim port = New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-            port.Start()
-            Dim free = CType(port.LocalEndpoint, Net.IPEndPoint).Port
-            port.Stop()
-            ResetConfig(";10001;", ";" & free & ";")
-            form.Close()
-            form = OpenForm()
             Dim seen = Answering(Sub() Click(form.BtnPingPong), DialogResult.OK)
             Assert.Contains(seen, Function(t) t.Contains("Socket-Fehler"))
             Assert.Contains("ERROR - Verbindung", form.MeldungenTextBox.Text)
