@@ -8,9 +8,12 @@ Public Module Harness
     Private ReadOnly Shipped As String = File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config"))
 
     ' Puts the shipped config back beside the program, with the given replacements, and no Daten copy.
-    ' A fresh TSE stand-in on a free port of this machine, for each test that needs one.
+    ' A fresh TSE stand-in on a free port of this machine, for each test that needs one; its export
+    ' folder is where the libservercomm stand-in fetches from, as start.sh sets it.
     Public Function StartTSE() As TSEStandIn.TSEServer
-        Return New TSEStandIn.TSEServer(0, Path.Combine(Path.GetTempPath(), "tse-export-" & Guid.NewGuid().ToString("N")))
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "tse-export-" & Guid.NewGuid().ToString("N"))
+        Environment.SetEnvironmentVariable("KFZTSE_TSE_EXPORT", folder)
+        Return New TSEStandIn.TSEServer(0, folder)
     End Function
 
     ' The shipped config with both companies pointed at the stand-in's port.

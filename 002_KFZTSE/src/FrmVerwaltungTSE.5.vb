@@ -92,14 +92,14 @@ Partial Public Class FrmVerwaltungTSE
                             BackWorkStat = "ERROR"
                             BackWorkText = "UpdateTimeRequested: Es ist ein Fehler aufgetreten - " & updTime.Status
 
-                            BackworkExport.ReportProgress(1)
+                            ReportExportProgress()
                             usedError = True
                         End If
                     Catch ex As Exception
                         BackWorkStat = "ERROR"
                         BackWorkText = "UpdateTimeRequested: Es ist ein Fehler aufgetreten - " & ex.Message
 
-                        BackworkExport.ReportProgress(1)
+                        ReportExportProgress()
                         usedError = True
                     End Try
                 End If
@@ -152,6 +152,12 @@ Partial Public Class FrmVerwaltungTSE
         End If
     End Sub
 
+    'Meldung und Event im UI-Thread verarbeiten, bevor der Export weiterläuft: die Felder werden gleich wieder
+    'überschrieben, und ExportNumBytes kommt aus dem ExportEnd-Event
+    Private Sub ReportExportProgress()
+        Invoke(New Action(Sub() BackWorkExport_ProgressChanged(BackWorkExport, New ProgressChangedEventArgs(1, Nothing))))
+    End Sub
+
     Private Sub BackWorkExport_ProgressChanged(sender As Object, e As ProgressChangedEventArgs)
         WriteProtokoll(BackWorkStat, BackWorkText)
         If BackWorkEvent.Trim <> "" Then
@@ -186,7 +192,7 @@ Partial Public Class FrmVerwaltungTSE
         Catch ex As Exception
             BackWorkStat = "ERROR"
             BackWorkText = "Verbindung öffnen: Es ist ein Socket-Fehler aufgetreten - " & ex.Message
-            BackworkExport.ReportProgress(1)
+            ReportExportProgress()
             'error occured
         End Try
 
@@ -205,7 +211,7 @@ Partial Public Class FrmVerwaltungTSE
         Catch ex As Exception
             BackWorkStat = "ERROR"
             BackWorkText = "Verbindung öffnen: Es ist ein Zertifikatsfehler aufgetreten  - " & ex.Message
-            BackworkExport.ReportProgress(1)
+            ReportExportProgress()
             'error occured
             Return False
         End Try
@@ -225,7 +231,7 @@ Partial Public Class FrmVerwaltungTSE
             sslStream = Nothing
             BackWorkStat = "ERROR"
             BackWorkText = "Verbindung schliessen: Es ist ein Socket-Fehler aufgetreten - " & ex.Message
-            BackworkExport.ReportProgress(1)
+            ReportExportProgress()
             'error occured
         End Try
     End Sub
@@ -244,12 +250,12 @@ Partial Public Class FrmVerwaltungTSE
             BackWorkStat = "INFO"
             BackWorkText = clientIDMessage
             BackWorkEvent = ""
-            BackworkExport.ReportProgress(1)
+            ReportExportProgress()
         End If
         BackWorkStat = "INFO"
         BackWorkText = jsonMessage
         BackWorkEvent = ""
-        BackworkExport.ReportProgress(1)
+        ReportExportProgress()
         If clientSocket Is Nothing Then
             ConnectTSESecureExport(remoteName, remotePort)
             If clientSocket Is Nothing OrElse sslStream Is Nothing Then
@@ -292,7 +298,7 @@ Partial Public Class FrmVerwaltungTSE
                                 BackWorkText = "Es ist ein Fehler aufgetreten - Kommando: " & retErr.Command &
                                             " Fehlercode: " & retErr.Code & " - Beschreibung: " & retErr.Desc
                                 BackWorkEvent = ""
-                                BackworkExport.ReportProgress(1)
+                                ReportExportProgress()
                                 inExport = False
 
                                 retMsg = ""
@@ -308,7 +314,7 @@ Partial Public Class FrmVerwaltungTSE
                                 BackWorkStat = "INFO"
                                 BackWorkText = line
                                 BackWorkEvent = line
-                                BackworkExport.ReportProgress(1)
+                                ReportExportProgress()
 
                                 If Regex.IsMatch(line, Chr(&H22) & "Event" & Chr(&H22) & ":" & Chr(&H22) & "ExportStart" & Chr(&H22), RegexOptions.IgnoreCase) Then
                                     inExport = True
@@ -326,10 +332,12 @@ Partial Public Class FrmVerwaltungTSE
                                 BackWorkStat = "INFO"
                                 BackWorkText = line
                                 BackWorkEvent = ""
-                                BackworkExport.ReportProgress(1)
+                                ReportExportProgress()
 
                                 If Regex.IsMatch(line, jsonCommand, RegexOptions.IgnoreCase) Then
                                     retMsg = line
+                                    'nur der Export wartet auf seine Events, jedes andere Kommando endet mit seiner Antwort
+                                    If jsonCommand <> ExportCmdStr Then inExport = False
                                 End If
 
                             ElseIf line.Trim = String.Empty Then
@@ -349,13 +357,13 @@ Partial Public Class FrmVerwaltungTSE
                 BackWorkStat = "ERROR"
                 BackWorkText = "Verbindungsaufbau nicht möglich: Es ist ein Socket-Fehler aufgetreten"
                 BackWorkEvent = ""
-                BackworkExport.ReportProgress(1)
+                ReportExportProgress()
             End If
         Catch ex As Exception
             BackWorkStat = "ERROR"
             BackWorkText = "Verbindung Daten senden: Es ist ein Socket-Fehler aufgetreten - " & ex.Message
             BackWorkEvent = ""
-            BackworkExport.ReportProgress(1)
+            ReportExportProgress()
             'error occured
         End Try
         Return retMsg.Trim
