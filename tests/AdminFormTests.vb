@@ -36,24 +36,39 @@ Public Class AdminFormTests
             Assert.Empty(Answering(Sub() Click(form.BtnSetDefaultClientID), DialogResult.OK))
             Assert.Equal("ok", form.TxtSetDefaultClientIDStatus.Text)
             Assert.Equal("12", tse.Device.DefaultClient)
-            form.DgvClientID(0, 1).Value = "1 2"
+            Show(form, form.TabInit)
+            UserEdit(form.DgvClientID, 2, "1;3")
             Assert.False(form.BtnRegisterClientID.Enabled)
-            form.DgvClientID(0, 1).Value = "13"
+            Assert.NotEqual("", form.DgvClientID(0, 2).ErrorText)
+            Click(form.BtnRegisterClientID)
+            Assert.Empty(tse.Device.Clients)
+            UserEdit(form.DgvClientID, 2, "13")
+            Assert.True(form.BtnRegisterClientID.Enabled)
             Assert.Empty(Answering(Sub() Click(form.BtnRegisterClientID), DialogResult.OK))
-            Assert.Equal({"11", "13"}, tse.Device.Clients)
+            Assert.Equal({"11", "12", "13"}, tse.Device.Clients)
             form.DgvClientID.ClearSelection()
-            form.DgvClientID.Rows(1).Selected = True
+            form.DgvClientID.Rows(2).Selected = True
             form.TxtDefaultClientID.Text = "13"
             Assert.Contains(Answering(Sub() Click(form.BtnDeregisterClientID), DialogResult.OK), Function(t) t.Contains("kann nicht gelöscht werden"))
             form.TxtDefaultClientID.Text = "11"
             Assert.Contains(Answering(Sub() Click(form.BtnDeregisterClientID), DialogResult.Yes), Function(t) t.Contains("Soll die Client-ID: 13"))
             Assert.Equal("ok", form.TxtDeregisterClientIDStatus.Text)
-            Assert.Equal({"11"}, tse.Device.Clients)
-            Assert.Equal(1, form.DgvClientID.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+            Assert.Equal({"11", "12"}, tse.Device.Clients)
+            Assert.Equal(2, form.DgvClientID.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
         Finally
             form.Close()
         End Try
-        Assert.Contains("<value>127.0.0.1;" & tse.Port & ";12345;12345;12;11</value>", File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config")))
+        Assert.Contains("<value>127.0.0.1;" & tse.Port & ";12345;12345;12;11,12</value>", File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config")))
+    End Sub
+
+    ' A user's edit of a grid cell: the current cell is put there, edited and committed, and the
+    ' form's queued work runs.
+    Private Sub UserEdit(grid As DataGridView, row As Integer, text As String)
+        grid.CurrentCell = grid(0, row)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = text
+        grid.EndEdit()
+        Application.DoEvents()
     End Sub
 
     <Fact>

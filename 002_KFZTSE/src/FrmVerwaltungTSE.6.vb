@@ -588,6 +588,12 @@ Partial Public Class FrmVerwaltungTSE
         End Try
     End Sub
 
+    ' Mono stores a value typed into the new row while the row is still the new row, whose cells read
+    ' as empty, so CellValueChanged finds nothing to check; once the edit has ended the row holds it.
+    Private Sub DgvClientID_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DgvClientID.CellEndEdit
+        BeginInvoke(New Action(Sub() DgvClientID_CellValueChanged(sender, e)))
+    End Sub
+
     Private Sub DgvClientID_UserAddedRow(sender As Object, e As DataGridViewRowEventArgs) Handles DgvClientID.UserAddedRow
         CheckDgvMaxRows()
     End Sub
