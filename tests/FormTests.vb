@@ -26,8 +26,12 @@ Public Class FormTests
         Dim form = OpenForm(service:=True)
         Try
             Assert.Contains(form.TabKFZTSE.TabPages.Cast(Of TabPage), Function(t) t.Name = "TabInit")
-            form.TsmCtrlAltF2.PerformClick()
+            PressKeys(form, Keys.Control Or Keys.Alt Or Keys.F2)
             Assert.DoesNotContain(form.TabKFZTSE.TabPages.Cast(Of TabPage), Function(t) t.Name = "TabInit")
+            ServiceKeys(form, "falsch")
+            Assert.DoesNotContain(form.TabKFZTSE.TabPages.Cast(Of TabPage), Function(t) t.Name = "TabInit")
+            ServiceKeys(form, "$wF")
+            Assert.Contains(form.TabKFZTSE.TabPages.Cast(Of TabPage), Function(t) t.Name = "TabSetup")
         Finally
             form.Close()
         End Try

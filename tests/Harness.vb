@@ -35,15 +35,24 @@ Public Module Harness
         Dim form As New KFZTSE.FrmVerwaltungTSE
         form.Show()
         Application.DoEvents()
-        If service Then
-            Answering(Sub() form.TsmCtrlAltF1.PerformClick(),
-                      Sub(box)
-                          box.Controls.OfType(Of TextBox).First().Text = "$wF"
-                          box.DialogResult = DialogResult.OK
-                      End Sub)
-        End If
+        If service Then ServiceKeys(form, "$wF")
         Return form
     End Function
+
+    ' Ctrl+Alt+F1, and the password typed into the box that asks for it.
+    Public Sub ServiceKeys(form As Form, password As String)
+        Answering(Sub() PressKeys(form, Keys.Control Or Keys.Alt Or Keys.F1),
+                  Sub(box)
+                      box.Controls.OfType(Of TextBox).First().Text = password
+                      box.DialogResult = DialogResult.OK
+                  End Sub)
+    End Sub
+
+    ' Keys as Mono hands them to the form: a key-down message for its window, with the modifiers held.
+    Public Sub PressKeys(form As Form, keys As Keys)
+        Dim msg = Message.Create(form.Handle, &H100, New IntPtr(keys And Keys.KeyCode), IntPtr.Zero)
+        GetType(Form).GetMethod("ProcessCmdKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, New Object() {msg, keys})
+    End Sub
 
     Public Sub Show(form As Form, page As TabPage)
         DirectCast(page.Parent, TabControl).SelectedTab = page

@@ -2761,7 +2761,6 @@ Partial Class FrmVerwaltungTSE
         '
         'ContextMenuStrip1
         '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TsmCtrlAltF1, Me.TsmCtrlAltF2})
         Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
         Me.ContextMenuStrip1.Size = New System.Drawing.Size(152, 48)
         '
@@ -2780,6 +2779,8 @@ Partial Class FrmVerwaltungTSE
             Or System.Windows.Forms.Keys.F2), System.Windows.Forms.Keys)
         Me.TsmCtrlAltF2.Size = New System.Drawing.Size(151, 22)
         Me.TsmCtrlAltF2.Text = "2"
+        ' Mono registers a shortcut only for an item that has its keys when it is added to the strip.
+        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.TsmCtrlAltF1, Me.TsmCtrlAltF2})
         '
         'FrmVerwaltungTSE
         '
