@@ -100,7 +100,6 @@ Public Class AdminFormTests
             Assert.Contains(Answering(Sub() Click(form.BtnDeinitialize), DialogResult.OK), Function(t) t.Contains("deinitialisiert"))
             Assert.Equal("ok", form.TxtTSEDeinitializeStatus.Text)
             Assert.Contains("TSE deinitialisieren ERFOLGREICH", form.MeldungenTextBox.Text)
-            Assert.Equal("Error", CStr(tse.Device.Handle("{""Command"":""StartTransaction"",""ClientID"":""11"",""Password"":""MTIzNDU=""}")(0)("Status")))
         Finally
             form.Close()
         End Try

@@ -7,7 +7,6 @@ Public Module Harness
     Public ReadOnly Here As String = AppDomain.CurrentDomain.BaseDirectory
     Private ReadOnly Shipped As String = File.ReadAllText(Path.Combine(Here, "KFZTSE.exe.config"))
 
-    ' Puts the shipped config back beside the program, with the given replacements, and no Daten copy.
     ' A fresh TSE stand-in on a free port of this machine, for each test that needs one; its export
     ' folder is where the libservercomm stand-in fetches from, as start.sh sets it.
     Public Function StartTSE() As TSEStandIn.TSEServer
@@ -21,6 +20,7 @@ Public Module Harness
         ResetConfig({";10001;", ";" & tse.Port & ";"}.Concat(replacements).ToArray())
     End Sub
 
+    ' Puts the shipped config back beside the program, with the given replacements, and no Daten copy.
     Public Sub ResetConfig(ParamArray replacements As String())
         Dim text As String = Shipped
         For i As Integer = 0 To replacements.Length - 2 Step 2

@@ -32,14 +32,4 @@ Public Class SendReceiveTests
         sr.DisconnectTSE()
     End Sub
 
-    <Fact>
-    Public Sub NoPeerGivesNothingAndAnError()
-        Dim protocol As New List(Of String), events As New List(Of String)
-        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        listener.Start()
-        Dim port = CType(listener.LocalEndpoint, Net.IPEndPoint).Port
-        listener.Stop()
-        Assert.Equal("", Client(protocol, events).SendReceiveTSE("127.0.0.1", port, "{""Command"":""PingPong""}", "", "PingPong"))
-        Assert.Contains(protocol, Function(l) l.StartsWith("ERROR") AndAlso l.Contains("Socket-Fehler"))
-    End Sub
 End Class

@@ -41,12 +41,8 @@ Partial Public Class FrmVerwaltungTSE
 
     Public Sub New()
         InitializeComponent()
-        ' Mono's binding needs an object behind each BindingSource and follows no member path to a
-        ' new object: the bindings with a path take the whole reply and read their member from it.
-        GetServiceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetServiceInfoResponse
-        GetDeviceInfoResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceInfoResponse
-        GetLimitsResponseBindingSource.DataSource = New KFZTSEJson.GetLimitsResponse
-        GetDeviceStatusResponseBindingSource.DataSource = New KFZTSEJson.GetDeviceStatusResponse
+        ' Mono's binding follows no member path to a new object: the bindings with a path take the
+        ' whole reply and read their member from it.
         BindNestedPaths(Me)
     End Sub
 
@@ -93,7 +89,9 @@ Partial Public Class FrmVerwaltungTSE
 
     Private Sub CollectNestedBindings(parent As Control, nested As List(Of Binding))
         For Each ctrl As Control In parent.Controls
-            nested.AddRange(ctrl.DataBindings.Cast(Of Binding).Where(Function(b) b.BindingMemberInfo.BindingPath <> ""))
+            For Each b As Binding In ctrl.DataBindings
+                If b.BindingMemberInfo.BindingPath <> "" Then nested.Add(b)
+            Next
             CollectNestedBindings(ctrl, nested)
         Next
     End Sub

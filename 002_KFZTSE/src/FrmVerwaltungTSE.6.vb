@@ -699,7 +699,7 @@ Partial Public Class FrmVerwaltungTSE
 
             Dim AllClientIds As String = ""
             For Each row As DataGridViewRow In DgvClientID.Rows
-                If row.Cells(0).Value IsNot Nothing Then AllClientIds = AllClientIds & CType(row.Cells(0).Value, String).Trim & " "
+                If row.Cells(0).Value IsNot Nothing AndAlso CType(row.Cells(0).Value, String).Trim <> "" Then AllClientIds = AllClientIds & CType(row.Cells(0).Value, String).Trim & " "
             Next
 
             If AllClientIds.Trim <> "" Then

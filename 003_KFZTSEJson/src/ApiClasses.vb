@@ -228,9 +228,12 @@ Public Class ExportRemoveStatus
 End Class
 
 REM - API Class : RegisterClientIDRequest
-<Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn, ItemNullValueHandling:=Newtonsoft.Json.NullValueHandling.Ignore)> _
+<Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn)> _
 Partial Public Class RegisterClientIDRequest
 
+    <Newtonsoft.Json.JsonProperty("Command")>
+    Public Property Command As String
+       
     <Newtonsoft.Json.JsonProperty("ClientID")>
     Public Property ClientID As String
        
@@ -240,18 +243,6 @@ Partial Public Class RegisterClientIDRequest
     ''' </summary>
     <Newtonsoft.Json.JsonProperty("Password")>
     Public Property Password As String
-       
-End Class
-
-REM - API Class : RegisterClientIDResponse
-<Newtonsoft.Json.JsonObject(Newtonsoft.Json.MemberSerialization.OptIn)> _
-Partial Public Class RegisterClientIDResponse
-
-    <Newtonsoft.Json.JsonProperty("Command")>
-    Public Property Command As String
-       
-    <Newtonsoft.Json.JsonProperty("Status")>
-    Public Property Status As String
        
 End Class
 

@@ -1,7 +1,11 @@
 Imports Newtonsoft.Json
 
-<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
+<JsonObject(MemberSerialization.OptIn)>
 Partial Public Class FinishTransactionRequest
+    <JsonProperty("Command")>
+    Public Property Command As String
+    <JsonProperty("ClientID")>
+    Public Property ClientID As String
     <JsonProperty("TransactionNumber")>
     Public Property TransactionNumber As Integer
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Takes Command and ClientID from CancelRequest; the rest of the class is in FinishTransactionRequest.2.vb.
+''' Writes the CancelRequest keys; the keys of its own are in FinishTransactionRequest.2.vb.
 ''' </summary>
 Partial Public Class FinishTransactionRequest
     Inherits CancelRequest

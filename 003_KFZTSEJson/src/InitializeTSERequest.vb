@@ -1,7 +1,8 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Takes Command and Password from RegisterClientIdRequest; Description is in gartedorFiskal_c_DataContracts.vb.
+''' Writes Command, Description and Password, declared in gartedorFiskal_c_DataContracts.vb, and the
+''' Id and ClientID inherited from RegisterClientIdRequest, whose Command and Password its own replace.
 ''' </summary>
 Partial Public Class InitializeTSERequest
     Inherits RegisterClientIdRequest

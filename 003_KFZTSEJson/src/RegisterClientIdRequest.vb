@@ -1,8 +1,9 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Adds Id to the inherited Command. DeregisterClientIDRequest sends its identifier under ClientID
-''' instead.
+''' Adds Id to the inherited Command; ApiClasses.vb adds ClientID, Password and a Command of its own
+''' in place of the inherited one. Like DeregisterClientIDRequest, the caller sends the identifier
+''' under ClientID.
 ''' </summary>
 Partial Public Class RegisterClientIdRequest
     Inherits CommandBase

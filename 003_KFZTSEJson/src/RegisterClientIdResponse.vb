@@ -3,7 +3,30 @@ Imports Newtonsoft.Json
 ''' <summary>
 ''' Command and Status only. No identifier is returned, so the caller keeps the Id it sent.
 ''' </summary>
-Partial Public Class RegisterClientIdResponse
+<JsonObject(MemberSerialization.OptIn)>
+Public Class RegisterClientIdResponse
+    Protected _Command As String
+    <JsonProperty("Command")>
+    Public Property Command As String
+        Get
+            Return _Command
+        End Get
+        Set(ByVal value As String)
+            _Command = value
+        End Set
+    End Property
+
+    Protected _Status As String
+    <JsonProperty("Status")>
+    Public Property Status As String
+        Get
+            Return _Status
+        End Get
+        Set(ByVal value As String)
+            _Status = value
+        End Set
+    End Property
+
     Public Sub New()
     End Sub
 

@@ -4,8 +4,19 @@ Imports Newtonsoft.Json
 ''' <summary>
 ''' StartTransaction
 ''' </summary>
-<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
+<JsonObject(MemberSerialization.OptIn)>
 Partial Public Class StartTransactionRequest
+
+  ''' <remarks>immer "StartTransaction"</remarks>
+  <JsonProperty("Command")>
+  Public Property Command As String
+
+  ''' <summary>
+  ''' UserID oder Print-Client-ID, um zu identfizieren, wer startTransaction aufgerufen hat. 
+  ''' Optional; max. 300 Zeichen
+  ''' </summary>
+  <JsonProperty("ClientID")>
+  Public Property ClientID As String
 
   ''' <summary>
   ''' Energiebedarf eines Prozesses oder Blockheizkraftwerk oder Sockelsteuerung A/B: 

@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Takes Command and ClientID from CancelRequest; the rest of the class is in StartTransactionRequest.2.vb.
+''' Has no fields of its own and writes the CancelRequest keys unchanged.
 ''' </summary>
 Partial Public Class StartTransactionRequest
     Inherits CancelRequest

@@ -688,22 +688,11 @@ Public Property SupportedCommands() As String()
     End Property
 End Class
 
-<JsonObject(MemberSerialization.OptIn, ItemNullValueHandling:=NullValueHandling.Ignore)>
-Partial Public Class InitializeTSERequest
-    Private _Description As String
-<JsonProperty("Description")>
-Public Property Description() As String
-            Get
-                Return _Description
-            End Get
-            Set(value As String)
-                _Description = value
-            End Set
-        End Property
-End Class
-
 <JsonObject(MemberSerialization.OptIn)>
-Partial Public Class InitializeTSEResponse
+Partial Public Class InitializeTSERequest
+    ''' <summary>
+    ''' Under default settings a Command left as Nothing is still written, as "Command": null.
+    ''' </summary>
     Private _Command As String
 <JsonProperty("Command")>
 Public Property Command() As String
@@ -715,14 +704,29 @@ Public Property Command() As String
         End Set
     End Property
 
-    Private _Status As String
-<JsonProperty("Status")>
-Public Property Status() As String
+    Private _Description As String
+<JsonProperty("Description")>
+Public Property Description() As String
             Get
-                Return _Status
+                Return _Description
             End Get
             Set(value As String)
-                _Status = value
+                _Description = value
+            End Set
+        End Property
+
+    ''' <summary>
+    ''' Because of OptIn this key is included in the serialized request, so the text produced for
+    ''' this object contains the password as given.
+    ''' </summary>
+    Private _Password As String
+<JsonProperty("Password")>
+Public Property Password() As String
+            Get
+                Return _Password
+            End Get
+            Set(value As String)
+                _Password = value
             End Set
         End Property
 End Class
