@@ -68,6 +68,7 @@ Partial Public Class FrmVerwaltungTSE
     Private Sub BindNestedPaths(parent As Control)
         Dim nested As New List(Of Binding)
         CollectNestedBindings(parent, nested)
+        ' All are removed before any is added again: in one pass Mono's Binding.Check fails (NullReferenceException).
         For Each b As Binding In nested
             b.Control.DataBindings.Remove(b)
         Next

@@ -699,7 +699,8 @@ Partial Public Class FrmVerwaltungTSE
 
             Dim AllClientIds As String = ""
             For Each row As DataGridViewRow In DgvClientID.Rows
-                If row.Cells(0).Value IsNot Nothing AndAlso CType(row.Cells(0).Value, String).Trim <> "" Then AllClientIds = AllClientIds & CType(row.Cells(0).Value, String).Trim & " "
+                Dim id As String = CType(row.Cells(0).Value, String)
+                If id IsNot Nothing AndAlso id.Trim <> "" Then AllClientIds = AllClientIds & id.Trim & " "
             Next
 
             If AllClientIds.Trim <> "" Then
