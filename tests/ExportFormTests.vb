@@ -97,6 +97,37 @@ Public Class ExportFormTests
     End Sub
 
     <Fact>
+    Public Sub ARefusedUpdateTimeEndsTheExport()
+        Dim tse = StartTSE()
+        ResetConfig(tse)
+        Dim form = OpenForm()
+        Try
+            form.TxtOldPasswordAdmin.Text = "wrong"
+            Dim seen = Export(form, Nothing)
+            Assert.False(form.BackWorkExport.IsBusy)
+            Assert.Contains("Fehlercode: -5019", seen(0))
+            Assert.Contains("Kommando: UpdateTime", seen(1))
+            Assert.False(tse.Device.TimeSet)
+            Assert.Equal("", form.ExportAllStatusTextBox.Text)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExportEndsWhenTheTSEClosesBeforeTheEndOfItsAnswer()
+        ResetConfig(";10001;", ";" & ScriptedTSE(ChrW(2) & "{""Command"":""Export"",""Status"":""ok""", 2) & ";")
+        Dim form = OpenForm()
+        Try
+            Export(form, Nothing)
+            Assert.False(form.BackWorkExport.IsBusy)
+            Assert.Contains("Socket-Fehler", form.MeldungenTextBox.Text)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub WithoutNPARDataTheFileMustBeCopiedByHand()
         Dim tse = StartTSE()
         tse.Device.TimeSet = True

@@ -15,6 +15,29 @@ Public Module Harness
         Return New TSEStandIn.TSEServer(0, folder)
     End Function
 
+    ' A TLS peer on a free port of this machine for answers the stand-in never gives: it reads the
+    ' given number of request frames, writes the answer as it is and closes the connection.
+    Public Function ScriptedTSE(answer As String, Optional frames As Integer = 1) As Integer
+        Dim listener As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        listener.Start()
+        Dim certificate = TSEStandIn.TSEServer.MakeCertificate()
+        Dim peer As New Threading.Thread(Sub()
+                                             Using client = listener.AcceptTcpClient(), tls As New Net.Security.SslStream(client.GetStream(), False)
+                                                 tls.AuthenticateAsServer(certificate, False, Security.Authentication.SslProtocols.Tls12, False)
+                                                 Dim b As Integer
+                                                 Do
+                                                     b = tls.ReadByte()
+                                                     If b = 3 Then frames -= 1
+                                                 Loop Until frames = 0 OrElse b < 0
+                                                 Dim bytes = Text.Encoding.ASCII.GetBytes(answer)
+                                                 tls.Write(bytes, 0, bytes.Length)
+                                             End Using
+                                             listener.Stop()
+                                         End Sub) With {.IsBackground = True}
+        peer.Start()
+        Return CType(listener.LocalEndpoint, Net.IPEndPoint).Port
+    End Function
+
     ' The shipped config with both companies pointed at the stand-in's port.
     Public Sub ResetConfig(tse As TSEStandIn.TSEServer, ParamArray replacements As String())
         ResetConfig({";10001;", ";" & tse.Port & ";"}.Concat(replacements).ToArray())

@@ -32,4 +32,36 @@ Public Class SendReceiveTests
         sr.DisconnectTSE()
     End Sub
 
+    <Fact>
+    Public Sub AConnectThatFailedIsMadeAgainOnTheNextSend()
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
+        Dim protocol As New List(Of String), events As New List(Of String)
+        Dim sr = Client(protocol, events)
+        Assert.Equal("", sr.SendReceiveTSE("127.0.0.1", port, "{""Command"":""PingPong""}", "", "PingPong"))
+        Dim tse As New TSEStandIn.TSEServer(port, IO.Path.GetTempPath())
+        Assert.Contains("""Status"":""ok""", sr.SendReceiveTSE("127.0.0.1", port, "{""Command"":""PingPong""}", "", "PingPong"))
+        sr.DisconnectTSE()
+    End Sub
+
+    <Fact>
+    Public Sub ReplyAfterAnEventLineEndedByCRLF()
+        Dim protocol As New List(Of String), events As New List(Of String)
+        Dim reply = "{""Command"":""PingPong"",""Status"":""ok""}"
+        Dim port = ScriptedTSE(ChrW(2) & "{""Event"":""DeviceStatus"",""DeviceStatus"":""ok""}" & vbCrLf & reply & vbCrLf & ChrW(3))
+        Assert.Equal(reply, Client(protocol, events).SendReceiveTSE("127.0.0.1", port, "{""Command"":""PingPong""}", "", "PingPong"))
+        Assert.Single(events)
+    End Sub
+
+    <Fact>
+    Public Sub ASendEndsWhenTheTSEClosesAfterTheClientIDReply()
+        Dim protocol As New List(Of String), events As New List(Of String)
+        Dim port = ScriptedTSE(ChrW(2) & "{""Command"":""SetDefaultClientID"",""Status"":""ok""}" & vbLf & ChrW(3), 2)
+        Dim send = Threading.Tasks.Task.Run(Function() Client(protocol, events).SendReceiveTSE("127.0.0.1", port, "{""Command"":""PingPong""}", "{""Command"":""SetDefaultClientID"",""ClientID"":""11""}", "PingPong"))
+        Assert.True(send.Wait(10000))
+        Assert.Equal("", send.Result)
+    End Sub
+
 End Class

@@ -54,6 +54,8 @@ Public Class TSESendReceive
 
         Catch socketException As Exception
             RaiseEvent WriteProto("ERROR", "Verbindung öffnen: Es ist ein Socket-Fehler aufgetreten - " + socketException.Message)
+            'Socket schliessen, damit der nächste Aufruf neu verbindet
+            DisconnectTSESecure()
         End Try
     End Sub
 
@@ -93,7 +95,7 @@ Public Class TSESendReceive
         Dim receivedMessage As String = ""
         Dim buffer(4096) As Byte
         Dim jsonLines() As String
-        Dim delimiter() As Char = {Chr(13), Chr(10)}
+        Dim delimiter() As String = {vbCrLf}
         Dim delimiter2() As Char = {Chr(10)}
         Dim bClientIDMessage As Boolean = False
         Dim counter, counter2 As Integer
@@ -135,7 +137,7 @@ Public Class TSESendReceive
                     receivedMessage = ReadMessageSecure(sslStream)
                     If receivedMessage.Trim <> String.Empty Then
                         'Antwort splitten
-                        jsonLines = receivedMessage.Split(delimiter)
+                        jsonLines = receivedMessage.Split(delimiter, StringSplitOptions.None)
                         If jsonLines.Length < 2 Then jsonLines = receivedMessage.Split(delimiter2)
                         counter = jsonLines.Length
                         counter2 = 0
@@ -186,8 +188,8 @@ Public Class TSESendReceive
                         Next
 
                     Else
-                        'Kein Lesen, da keine Rückantwort der TSE?
-                        If Not bClientIDMessage Then Exit Do
+                        'Kein Lesen, da keine Rückantwort der TSE? Hat die TSE die Verbindung geschlossen, kommt keine mehr
+                        If Not bClientIDMessage OrElse (clientSocket.Poll(0, SelectMode.SelectRead) AndAlso clientSocket.Available = 0) Then Exit Do
                     End If
                 Loop
 

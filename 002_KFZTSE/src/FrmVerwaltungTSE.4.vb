@@ -153,7 +153,7 @@ Partial Public Class FrmVerwaltungTSE
             Dim IP As String
             Dim Port As String
             Dim Val As String
-            Dim Wert As Integer
+            Dim Wert As Double
 
             ' Header cells report index -1 and are ignored.
             If rowInd > -1 And colInd > -1 Then
@@ -171,7 +171,7 @@ Partial Public Class FrmVerwaltungTSE
                         ' PortNr prüfen
                         If IsNumeric(Val) Then
                             ' Non-numeric input becomes 0, so it fails the 1-65535 range check.
-                            Wert = CInt(Val)
+                            Wert = CDbl(Val)
                         Else
                             Wert = 0
                         End If
@@ -517,11 +517,12 @@ Partial Public Class FrmVerwaltungTSE
                                             If Me.SaveExportFile.ShowDialog <> Windows.Forms.DialogResult.OK Then
                                                 ' kein Kopieren wenn abgebrochen
                                             Else
-                                                ' File.Copy does not overwrite. An existing target
-                                                ' throws an IOException, which is logged and
-                                                ' reported through the error message below.
-                                                File.Copy(SrcTar, SaveExportFile.FileName)
+                                                ' The save dialog has asked before an existing
+                                                ' target is overwritten.
+                                                File.Copy(SrcTar, SaveExportFile.FileName, True)
                                             End If
+                                        Else
+                                            isError = True
                                         End If
                                     Else
                                         ResultString = GetResponseLibServer(LibSvr.srvcomm_response,
@@ -591,10 +592,11 @@ Partial Public Class FrmVerwaltungTSE
             Using myProcess As New System.Diagnostics.Process()
                 myProcess.StartInfo = ExecreferP
                 myProcess.Start()
-                myProcess.WaitForExit()
                 ' Success is judged by non-empty standard output, not by the exit code. The
-                ' function returns 0 for success and 1 for failure.
+                ' function returns 0 for success and 1 for failure. The output is read before
+                ' waiting, so a full pipe cannot hold the tool.
                 Dim stdout As String = myProcess.StandardOutput.ReadToEnd()
+                myProcess.WaitForExit()
                 If stdout.Trim = "" Then
                     Dim stderr As String = myProcess.StandardError.ReadToEnd()
                     funcres = 1

@@ -79,7 +79,8 @@ Partial Public Class FrmVerwaltungTSE
                 ExportSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
                 ExportSettings.Formatting = Formatting.None
                 ExportJsonMessage = JsonConvert.SerializeObject(updateTimeMsg, ExportSettings)
-                usedError = False
+                'ohne Antwort (Fehler der TSE) kein neuer Export
+                usedError = True
 
                 ExportRetMessage = SendReceiveTSEExport(TSEIPAddress, TSEPort, ExportJsonMessage, ExportClientIDMessage, updateTimeMsg.Command)
                 If ExportRetMessage.Trim() <> "" Then
@@ -94,6 +95,7 @@ Partial Public Class FrmVerwaltungTSE
 
                             ReportExportProgress()
                             usedError = True
+                            ExportRetMessage = ""
                         End If
                     Catch ex As Exception
                         BackWorkStat = "ERROR"
@@ -101,12 +103,18 @@ Partial Public Class FrmVerwaltungTSE
 
                         ReportExportProgress()
                         usedError = True
+                        ExportRetMessage = ""
                     End Try
                 End If
                 DisconnectTSEExport()
             Loop Until usedError
 
         Catch ex As Exception
+            BackWorkStat = "ERROR"
+            BackWorkText = "Beim Exportieren ist ein Fehler aufgetreten: " & ex.Message
+            ReportExportProgress()
+            ExportRetMessage = ""
+            ExportDeleteRetMessage = ""
         End Try
     End Sub
 
@@ -377,6 +385,7 @@ Partial Public Class FrmVerwaltungTSE
         Dim eofFlag As Boolean = False
         Do
             bytes = sslStream.Read(buffer, 0, buffer.Length)
+            If bytes = 0 Then Throw New IO.IOException("Die TSE hat die Verbindung vor dem Ende der Nachricht geschlossen")
 
             Dim i As Integer
             For i = 0 To buffer.Length - 1

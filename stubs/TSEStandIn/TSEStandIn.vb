@@ -239,7 +239,7 @@ Public Class TSEServer
     End Property
 
     ' A self-signed certificate for localhost, made by openssl in a temporary folder.
-    Private Shared Function MakeCertificate() As X509Certificate2
+    Public Shared Function MakeCertificate() As X509Certificate2
         Dim dir As String = Path.Combine(Path.GetTempPath(), "tse-standin-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dir)
         Try
