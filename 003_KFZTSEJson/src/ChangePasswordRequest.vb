@@ -42,7 +42,7 @@ Public Class ChangePasswordRequest
 
     Private _NewPassword As String
     ''' <summary>
-    ''' ErrorDefiniton names codes 30 and 34 for a wrong password and a new password equal to the
+    ''' ErrorDefinition names codes 30 and 34 for a wrong password and a new password equal to the
     ''' old one.
     ''' </summary>
     <JsonProperty("NewPassword")>

@@ -31,7 +31,7 @@ Public Class ChangePukRequest
 
     Private _NewPuk As String
     ''' <summary>
-    ''' Codes 28, 31, 33 and 35 in ErrorDefiniton name the PUK errors, including a new PUK equal to
+    ''' Codes 28, 31, 33 and 35 in ErrorDefinition name the PUK errors, including a new PUK equal to
     ''' the old one.
     ''' </summary>
     <JsonProperty("NewPuk")>

@@ -2,7 +2,7 @@
 ''' Holds constants only. Const members are Shared, so reference them through the class name; no
 ''' instance is needed.
 ''' </summary>
-Public Class ErrorDefiniton
+Public Class ErrorDefinition
 
 
     ''' <summary>
@@ -10,42 +10,42 @@ Public Class ErrorDefiniton
     ''' outside both ranges below so every code stays unique.
     ''' </summary>
     Public Const ERROR_RETRIEVE_LOG_MESSAGE_FAILED As Integer = -5001
-    Public Const ERROR_STORAGE_FAILUR As Integer = -5002
-    Public Const ERROR_UPDATE_TIME_FAILE As Integer = -5003
-    Public Const ERROR_PARAMETER_MISMATC As Integer = -5004
-    Public Const ERROR_ID_NOT_FOUN As Integer = -5005
-    Public Const ERROR_TRANSACTION_NUMBER_NOT_FOUN As Integer = -5006
-    Public Const ERROR_NO_DATA_AVAILABL As Integer = -5007
-    Public Const ERROR_TOO_MANY_RECORD As Integer = -5008
-    Public Const ERROR_START_TRANSACTION_FAILE As Integer = -5009
-    Public Const ERROR_UPDATE_TRANSACTION_FAILE As Integer = -5010
-    Public Const ERROR_FINISH_TRANSACTION_FAILE As Integer = -5011
-    Public Const ERROR_RESTORE_FAILE As Integer = -5012
-    Public Const ERROR_STORING_INIT_DATA_FAILE As Integer = -5013
-    Public Const ERROR_EXPORT_CERT_FAILE As Integer = -5014
-    Public Const ERROR_NO_LOG_MESSAG As Integer = -5015
-    Public Const ERROR_READING_LOG_MESSAG As Integer = -5016
-    Public Const ERROR_NO_TRANSACTIO As Integer = -5017
-    Public Const ERROR_SE_API_NOT_INITIALIZE As Integer = -5018
-    Public Const ERROR_TIME_NOT_SE As Integer = -5019
-    Public Const ERROR_CERTIFICATE_EXPIRE As Integer = -5020
-    Public Const ERROR_SECURE_ELEMENT_DISABLE As Integer = -5021
-    Public Const ERROR_USER_NOT_AUTHORIZE As Integer = -5022
-    Public Const ERROR_USER_NOT_AUTHENTICATE As Integer = -5023
-    Public Const ERROR_DESCRIPTION_NOT_SET_BY_MANUFACTURE As Integer = -5024
-    Public Const ERROR_DESCRIPTION_SET_BY_MANUFACTURE As Integer = -5025
-    Public Const ERROR_EXPORT_SERIAL_NUMBERS_FAILE As Integer = -5026
-    Public Const ERROR_GET_MAX_NUMBER_OF_CLIENTS_FAILE As Integer = -5027
-    Public Const ERROR_GET_CURRENT_NUMBER_OF_CLIENTS_FAILE As Integer = -5028
-    Public Const ERROR_GET_MAX_NUMBER_TRANSACTIONS_FAILE As Integer = -5029
-    Public Const ERROR_GET_CURRENT_NUMBER_OF_TRANSACTIONS_FAILE As Integer = -5030
-    Public Const ERROR_GET_SUPPORTED_UPDATE_VARIANTS_FAILE As Integer = -5031
-    Public Const ERROR_DELETE_STORED_DATA_FAILE As Integer = -5032
-    Public Const ERROR_UNEXPORTED_STORED_DAT As Integer = -5033
-    Public Const ERROR_SIGNING_SYSTEM_OPERATION_DATA_FAILE As Integer = -5034
-    Public Const ERROR_USER_ID_NOT_MANAGE As Integer = -5035
-    Public Const ERROR_USER_ID_NOT_AUTHENTICATE As Integer = -5036
-    Public Const ERROR_DISABLE_SECURE_ELEMENT_FAILE As Integer = -5037
+    Public Const ERROR_STORAGE_FAILURE As Integer = -5002
+    Public Const ERROR_UPDATE_TIME_FAILED As Integer = -5003
+    Public Const ERROR_PARAMETER_MISMATCH As Integer = -5004
+    Public Const ERROR_ID_NOT_FOUND As Integer = -5005
+    Public Const ERROR_TRANSACTION_NUMBER_NOT_FOUND As Integer = -5006
+    Public Const ERROR_NO_DATA_AVAILABLE As Integer = -5007
+    Public Const ERROR_TOO_MANY_RECORDS As Integer = -5008
+    Public Const ERROR_START_TRANSACTION_FAILED As Integer = -5009
+    Public Const ERROR_UPDATE_TRANSACTION_FAILED As Integer = -5010
+    Public Const ERROR_FINISH_TRANSACTION_FAILED As Integer = -5011
+    Public Const ERROR_RESTORE_FAILED As Integer = -5012
+    Public Const ERROR_STORING_INIT_DATA_FAILED As Integer = -5013
+    Public Const ERROR_EXPORT_CERT_FAILED As Integer = -5014
+    Public Const ERROR_NO_LOG_MESSAGE As Integer = -5015
+    Public Const ERROR_READING_LOG_MESSAGE As Integer = -5016
+    Public Const ERROR_NO_TRANSACTION As Integer = -5017
+    Public Const ERROR_SE_API_NOT_INITIALIZED As Integer = -5018
+    Public Const ERROR_TIME_NOT_SET As Integer = -5019
+    Public Const ERROR_CERTIFICATE_EXPIRED As Integer = -5020
+    Public Const ERROR_SECURE_ELEMENT_DISABLED As Integer = -5021
+    Public Const ERROR_USER_NOT_AUTHORIZED As Integer = -5022
+    Public Const ERROR_USER_NOT_AUTHENTICATED As Integer = -5023
+    Public Const ERROR_DESCRIPTION_NOT_SET_BY_MANUFACTURER As Integer = -5024
+    Public Const ERROR_DESCRIPTION_SET_BY_MANUFACTURER As Integer = -5025
+    Public Const ERROR_EXPORT_SERIAL_NUMBERS_FAILED As Integer = -5026
+    Public Const ERROR_GET_MAX_NUMBER_OF_CLIENTS_FAILED As Integer = -5027
+    Public Const ERROR_GET_CURRENT_NUMBER_OF_CLIENTS_FAILED As Integer = -5028
+    Public Const ERROR_GET_MAX_NUMBER_TRANSACTIONS_FAILED As Integer = -5029
+    Public Const ERROR_GET_CURRENT_NUMBER_OF_TRANSACTIONS_FAILED As Integer = -5030
+    Public Const ERROR_GET_SUPPORTED_UPDATE_VARIANTS_FAILED As Integer = -5031
+    Public Const ERROR_DELETE_STORED_DATA_FAILED As Integer = -5032
+    Public Const ERROR_UNEXPORTED_STORED_DATA As Integer = -5033
+    Public Const ERROR_SIGNING_SYSTEM_OPERATION_DATA_FAILED As Integer = -5034
+    Public Const ERROR_USER_ID_NOT_MANAGED As Integer = -5035
+    Public Const ERROR_USER_ID_NOT_AUTHENTICATED As Integer = -5036
+    Public Const ERROR_DISABLE_SECURE_ELEMENT_FAILED As Integer = -5037
 
     ''' <summary>
     ''' JSON codes are positive and all device codes above are negative, so the sign alone tells

@@ -29,7 +29,7 @@ Public Class ErrorTSEResponse
 
     Private _Code As Integer
     ''' <summary>
-    ''' Code is an Integer, so a reply with no Code key reads as 0, a value no ErrorDefiniton
+    ''' Code is an Integer, so a reply with no Code key reads as 0, a value no ErrorDefinition
     ''' constant uses.
     ''' </summary>
     <JsonProperty("Code")>

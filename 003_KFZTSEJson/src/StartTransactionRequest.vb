@@ -1,7 +1,7 @@
 Imports Newtonsoft.Json
 
 ''' <summary>
-''' Has no fields of its own and writes the CancelRequest keys unchanged.
+''' Writes the CancelRequest keys; the keys of its own are in StartTransactionRequest.Keys.vb.
 ''' </summary>
 Partial Public Class StartTransactionRequest
     Inherits CancelRequest
