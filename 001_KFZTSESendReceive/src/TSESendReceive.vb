@@ -31,7 +31,7 @@ Public Class TSESendReceive
     End Sub
 
 
-    'TSE Send Rceive SSL
+    'TSE Send Receive SSL
     '----------------------
     Public Function SendReceiveTSE(remoteName As String, ByVal remotePort As Integer, jsonMessage As String, clientIDMessage As String, jsonCommand As String) As String
         SendReceiveTSE = SendReceiveTSESecure(remoteName, remotePort, jsonMessage, clientIDMessage, jsonCommand)
@@ -64,8 +64,8 @@ Public Class TSESendReceive
     Private Function ValidateServerCertificate(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
         Try
             If sslPolicyErrors <> System.Net.Security.SslPolicyErrors.RemoteCertificateNotAvailable Then ValidateServerCertificate = True Else ValidateServerCertificate = False
-        Catch socketException As Exception
-            RaiseEvent WriteProto("ERROR", "Verbindung öffnen: Es ist ein Zertifikatsfehler aufgetreten - " + socketException.Message)
+        Catch certificateException As Exception
+            RaiseEvent WriteProto("ERROR", "Verbindung öffnen: Es ist ein Zertifikatsfehler aufgetreten - " + certificateException.Message)
             ValidateServerCertificate = False
         End Try
     End Function
@@ -87,18 +87,16 @@ Public Class TSESendReceive
         End Try
     End Sub
 
-    'Send Receive SSL TSR Message
+    'Send Receive SSL TSE Message
     '----------------------------
     Private Function SendReceiveTSESecure(remoteName As String, remotePort As Integer, jsonMessage As String, clientIDMessage As String, jsonCommand As String) As String
 
         Dim receivedRetMessage As String = ""
         Dim receivedMessage As String = ""
-        Dim buffer(4096) As Byte
         Dim jsonLines() As String
         Dim delimiter() As String = {vbCrLf}
         Dim delimiter2() As Char = {Chr(10)}
         Dim bClientIDMessage As Boolean = False
-        Dim counter, counter2 As Integer
 
         'Daten senden
         '------------
@@ -139,12 +137,8 @@ Public Class TSESendReceive
                         'Antwort splitten
                         jsonLines = receivedMessage.Split(delimiter, StringSplitOptions.None)
                         If jsonLines.Length < 2 Then jsonLines = receivedMessage.Split(delimiter2)
-                        counter = jsonLines.Length
-                        counter2 = 0
                         'json Zeilen lesen
                         For Each jsonLine As String In jsonLines
-                            counter2 = counter2 + 1
-
                             'Fehlermeldung?
                             If Regex.IsMatch(jsonLine, "Status"":""Error", RegexOptions.IgnoreCase) Then
                                 'Datei deserializen
@@ -155,7 +149,7 @@ Public Class TSESendReceive
                                 receivedRetMessage = ""
                                 receivedMessage = ""
                                 If jsonCommand = "StartTransaction" Then
-                                    If Content.Code = -5019 Then receivedRetMessage = "UpdateTimeRequested"
+                                    If Content.Code = ErrorDefinition.ERROR_TIME_NOT_SET Then receivedRetMessage = "UpdateTimeRequested"
                                 End If
                                 Exit Do
 
