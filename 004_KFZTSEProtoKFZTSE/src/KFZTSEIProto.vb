@@ -230,7 +230,7 @@ Imports NLog.Targets
                 ' the rule covers Debug to Fatal for all names ("*").
                 LogManager.Configuration = config
 
-                'SendReceieve starten
+                'SendReceive starten
                 SendReceive = New KFZTSESendReceive.TSESendReceive
 
                 'Events abonnieren
@@ -467,7 +467,7 @@ Imports NLog.Targets
     End Function
 
     ''' <summary>
-    ''' Den allkozierten Speicher freigeben
+    ''' Den allozierten Speicher freigeben
     ''' </summary>
     Public Sub FlushMemory()
 
@@ -521,7 +521,7 @@ Imports NLog.Targets
 
 
             ' The password is sent as Base64 of its UTF-8 bytes: "abc" becomes "YWJj".
-            Dim adminPW() As Byte = Text.Encoding.UTF8.GetBytes(TSETimeAdminPW)
+            Dim timeAdminPW() As Byte = Text.Encoding.UTF8.GetBytes(TSETimeAdminPW)
 
             Dim requestData As New KFZTSEJson.StartTransactionRequest()
 
@@ -529,7 +529,7 @@ Imports NLog.Targets
             requestData.Typ = "Kassenbeleg-V1"
             requestData.ClientID = TSE_Begin_Firma.ToString & TSE_Begin_KassenNr.ToString
             requestData.Data = ""
-            requestData.Password = Convert.ToBase64String(adminPW)
+            requestData.Password = Convert.ToBase64String(timeAdminPW)
 
             Dim returnStr As String
 
@@ -588,11 +588,11 @@ Imports NLog.Targets
                 ' exchange.
                 If returnStr = "UpdateTimeRequested" Then
 
-                    'Aktualisie Zeit abschicken.
+                    'Aktuelle Zeit abschicken.
                     Dim updData As New KFZTSEJson.UpdateTimeRequest
 
                     updData.Command = "UpdateTime"
-                    updData.Password = Convert.ToBase64String(adminPW)
+                    updData.Password = Convert.ToBase64String(timeAdminPW)
 
                     'JSON Objekt als JSON String aufbereiten.
                     settings.StringEscapeHandling = StringEscapeHandling.EscapeNonAscii
@@ -728,7 +728,7 @@ Imports NLog.Targets
             }, settings)
 
 
-            Dim adminPW() As Byte = Text.Encoding.UTF8.GetBytes(TSETimeAdminPW)
+            Dim timeAdminPW() As Byte = Text.Encoding.UTF8.GetBytes(TSETimeAdminPW)
 
             Dim requestData As New KFZTSEJson.FinishTransactionRequest()
 
@@ -737,7 +737,7 @@ Imports NLog.Targets
             requestData.TransactionNumber = TSE_Finish_TransactionNumber
             requestData.ClientID = TSE_Finish_Firma.ToString & TSE_Finish_KassenNr.ToString
             requestData.Data = objString.ToString
-            requestData.Password = Convert.ToBase64String(adminPW)
+            requestData.Password = Convert.ToBase64String(timeAdminPW)
 
             'JSON Objekt als JSON String aufbereiten.
             request = JsonConvert.SerializeObject(requestData, settings)
