@@ -312,7 +312,7 @@ Partial Public Class FrmVerwaltungTSE
                                 retMsg = ""
                                 recMsg = ""
 
-                                If retErr.Code = -5019 Then
+                                If retErr.Code = ErrorDefinition.ERROR_TIME_NOT_SET Then
                                     retMsg = "UpdateTimeRequested"
                                 End If
                                 Exit Do

@@ -373,7 +373,7 @@ Partial Public Class FrmVerwaltungTSE
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub ExportRemoveCheckBox_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportRemoveCheckBox.CheckedChanged
+    Private Sub ExportRemoveCheckBox_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ExportRemoveCheckBox.CheckedChanged
         ' Cancel is the default button. Setting Checked to False raises this event again, but with
         ' Checked False no second dialog appears.
         If ExportRemoveCheckBox.Checked AndAlso MessageBox.Show(
@@ -396,7 +396,7 @@ Partial Public Class FrmVerwaltungTSE
     Private Sub GetTarfilesFromHost(ByVal ExportTarFileName As String)
 
         Dim vutil As String = Path.Combine(Application.StartupPath, "vutil32.exe")
-        Dim NPAR_RO7 As String = Path.Combine(Application.StartupPath, "Daten", "NPAR-R07.DAT")
+        Dim NPAR_R07 As String = Path.Combine(Application.StartupPath, "Daten", "NPAR-R07.DAT")
         Dim NPARTxt As String = Path.Combine(Application.StartupPath, "TMP", "NPAR.TXT")
         Dim ExpTar As String = Path.Combine(Application.StartupPath, "TMP", ExportTarFileName)
         Dim DirTar As String = Path.Combine(Application.StartupPath, "Daten", "TSEEXPORT")
@@ -421,10 +421,10 @@ Partial Public Class FrmVerwaltungTSE
         Dim LibServerSRVPort As Integer = 37271
 
         ' Prüfen ob NPAR_R07 vorhanden ist
-        If File.Exists(NPAR_RO7) Then
+        If File.Exists(NPAR_R07) Then
             If File.Exists(vutil) Then
                 ' NPARTxt erzeugen
-                ResultVutil = GetNPARTxt(vutil, NPAR_RO7, NPARTxt)
+                ResultVutil = GetNPARTxt(vutil, NPAR_R07, NPARTxt)
                 If ResultVutil = 0 Then
                     Try
                         ' The unloaded text is read as code page 437. Only the first line is used;
@@ -582,15 +582,15 @@ Partial Public Class FrmVerwaltungTSE
         Dim funcres As Integer = 0
         ' Both paths are quoted so that spaces in them survive as single arguments.
         Dim strCmdText As String = "-unload -t """ & nparidx & """ """ & npartxt & """"
-        Dim ExecreferP As New System.Diagnostics.ProcessStartInfo(vutil, strCmdText)
+        Dim vutilStartInfo As New System.Diagnostics.ProcessStartInfo(vutil, strCmdText)
 
         Try
-            ExecreferP.RedirectStandardOutput = True
-            ExecreferP.RedirectStandardError = True
-            ExecreferP.UseShellExecute = False
-            ExecreferP.CreateNoWindow = True
+            vutilStartInfo.RedirectStandardOutput = True
+            vutilStartInfo.RedirectStandardError = True
+            vutilStartInfo.UseShellExecute = False
+            vutilStartInfo.CreateNoWindow = True
             Using myProcess As New System.Diagnostics.Process()
-                myProcess.StartInfo = ExecreferP
+                myProcess.StartInfo = vutilStartInfo
                 myProcess.Start()
                 ' Success is judged by non-empty standard output, not by the exit code. The
                 ' function returns 0 for success and 1 for failure. The output is read before
