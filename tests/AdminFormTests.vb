@@ -81,7 +81,7 @@ Public Class AdminFormTests
             Assert.Empty(Answering(Sub() Click(form.BtnInitialize), DialogResult.OK))
             Assert.Equal("ok", form.TxtTSEInitializeStatus.Text)
             Assert.True(tse.Device.Initialized)
-            Assert.Empty(Answering(Sub() Click(form.BtnUpdateTime), DialogResult.OK))
+            Assert.Empty(Answering(Sub() Click(form.BtnPerformSelfTest), DialogResult.OK))
             Assert.Equal("ok", form.TxtPerformSelfTestStatus.Text)
             Assert.Equal("1", form.TxtSelfTestStartStatusEvent.Text)
             Assert.Equal("ok - 1", form.TxtSelfTestEndStatusEvent.Text)

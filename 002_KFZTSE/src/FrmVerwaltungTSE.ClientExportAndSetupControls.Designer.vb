@@ -12,7 +12,7 @@ Partial Class FrmVerwaltungTSE
     Friend WithEvents TxtDeregisterClientIDStatus As TextBox
     Friend WithEvents LblDeregisterClientIDStatus As Label
     Friend WithEvents BtnDeregisterClientID As Button
-    Friend WithEvents BtnUpdateTime As Button
+    Friend WithEvents BtnPerformSelfTest As Button
     Friend WithEvents TxtPerformSelfTestStatus As TextBox
     Friend WithEvents LblPerformSelfTest As Label
     Friend WithEvents TabExport As TabPage

@@ -186,7 +186,7 @@ Partial Public Class FrmVerwaltungTSE
 
     End Sub
 
-    Private Sub CtrlShiftF1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TsmCtrlAltF1.Click
+    Private Sub TsmCtrlAltF1_Click(sender As Object, e As EventArgs) Handles TsmCtrlAltF1.Click
         Dim pwd As String
         pwd = InputBox("Passwort:", "Passwort", "")
         ' Only an entry found in benu brings back the Setup and Init tabs.
@@ -195,7 +195,7 @@ Partial Public Class FrmVerwaltungTSE
         End If
     End Sub
 
-    Private Sub CtrlShiftF2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TsmCtrlAltF2.Click
+    Private Sub TsmCtrlAltF2_Click(sender As Object, e As EventArgs) Handles TsmCtrlAltF2.Click
         ' Each tab is removed only if it is present, so this can run when the tabs are already
         ' hidden.
         If TabKFZTSE.Contains(TabSetup) Then TabKFZTSE.TabPages.Remove(TabSetup)

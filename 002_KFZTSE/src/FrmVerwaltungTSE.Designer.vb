@@ -196,7 +196,7 @@ Partial Class FrmVerwaltungTSE
         Me.LblOldPasswordAdmin = New System.Windows.Forms.Label()
         Me.TxtOldPasswordAdmin = New System.Windows.Forms.TextBox()
         Me.BtnChangePasswordAdmin = New System.Windows.Forms.Button()
-        Me.RegisterCIientIDPanel = New System.Windows.Forms.Panel()
+        Me.RegisterClientIDPanel = New System.Windows.Forms.Panel()
         Me.TxtDeregisterClientIDStatus = New System.Windows.Forms.TextBox()
         Me.LblDeregisterClientIDStatus = New System.Windows.Forms.Label()
         Me.BtnDeregisterClientID = New System.Windows.Forms.Button()
@@ -220,7 +220,7 @@ Partial Class FrmVerwaltungTSE
         Me.BtnResetOpenTransactions = New System.Windows.Forms.Button()
         Me.TxtPerformSelfTestStatus = New System.Windows.Forms.TextBox()
         Me.LblPerformSelfTest = New System.Windows.Forms.Label()
-        Me.BtnUpdateTime = New System.Windows.Forms.Button()
+        Me.BtnPerformSelfTest = New System.Windows.Forms.Button()
         Me.TxtTSEInitializeStatus = New System.Windows.Forms.TextBox()
         Me.LblTSEInitializeStatus = New System.Windows.Forms.Label()
         Me.BtnInitialize = New System.Windows.Forms.Button()
@@ -342,7 +342,7 @@ Partial Class FrmVerwaltungTSE
         Me.TabInit.SuspendLayout()
         Me.ChangePasswordTimeAdminPanel.SuspendLayout()
         Me.ChangePasswordAdminPanel.SuspendLayout()
-        Me.RegisterCIientIDPanel.SuspendLayout()
+        Me.RegisterClientIDPanel.SuspendLayout()
         CType(Me.DgvClientID, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.DeInitializePanel.SuspendLayout()
         Me.InitializePanel.SuspendLayout()
@@ -1942,7 +1942,7 @@ Partial Class FrmVerwaltungTSE
         '
         Me.TabInit.Controls.Add(Me.ChangePasswordTimeAdminPanel)
         Me.TabInit.Controls.Add(Me.ChangePasswordAdminPanel)
-        Me.TabInit.Controls.Add(Me.RegisterCIientIDPanel)
+        Me.TabInit.Controls.Add(Me.RegisterClientIDPanel)
         Me.TabInit.Controls.Add(Me.DeInitializePanel)
         Me.TabInit.Controls.Add(Me.InitializePanel)
         Me.TabInit.Controls.Add(Me.RestoreFactorySettingsPanel)
@@ -2206,26 +2206,26 @@ Partial Class FrmVerwaltungTSE
         Me.BtnChangePasswordAdmin.Text = "Admin-Passwort ändern"
         Me.BtnChangePasswordAdmin.UseVisualStyleBackColor = True
         '
-        'RegisterCIientIDPanel
+        'RegisterClientIDPanel
         '
-        Me.RegisterCIientIDPanel.AutoScroll = True
-        Me.RegisterCIientIDPanel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.RegisterCIientIDPanel.Controls.Add(Me.TxtDeregisterClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.LblDeregisterClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.BtnDeregisterClientID)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.TxtRegisterClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.LblRegisterClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.TxtSetDefaultClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.LblSetDefaultClientIDStatus)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.BtnSetDefaultClientID)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.TxtDefaultClientID)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.DgvClientID)
-        Me.RegisterCIientIDPanel.Controls.Add(Me.BtnRegisterClientID)
-        Me.RegisterCIientIDPanel.Dock = System.Windows.Forms.DockStyle.Top
-        Me.RegisterCIientIDPanel.Location = New System.Drawing.Point(3, 243)
-        Me.RegisterCIientIDPanel.Name = "RegisterCIientIDPanel"
-        Me.RegisterCIientIDPanel.Size = New System.Drawing.Size(1230, 135)
-        Me.RegisterCIientIDPanel.TabIndex = 4
+        Me.RegisterClientIDPanel.AutoScroll = True
+        Me.RegisterClientIDPanel.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
+        Me.RegisterClientIDPanel.Controls.Add(Me.TxtDeregisterClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.LblDeregisterClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.BtnDeregisterClientID)
+        Me.RegisterClientIDPanel.Controls.Add(Me.TxtRegisterClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.LblRegisterClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.TxtSetDefaultClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.LblSetDefaultClientIDStatus)
+        Me.RegisterClientIDPanel.Controls.Add(Me.BtnSetDefaultClientID)
+        Me.RegisterClientIDPanel.Controls.Add(Me.TxtDefaultClientID)
+        Me.RegisterClientIDPanel.Controls.Add(Me.DgvClientID)
+        Me.RegisterClientIDPanel.Controls.Add(Me.BtnRegisterClientID)
+        Me.RegisterClientIDPanel.Dock = System.Windows.Forms.DockStyle.Top
+        Me.RegisterClientIDPanel.Location = New System.Drawing.Point(3, 243)
+        Me.RegisterClientIDPanel.Name = "RegisterClientIDPanel"
+        Me.RegisterClientIDPanel.Size = New System.Drawing.Size(1230, 135)
+        Me.RegisterClientIDPanel.TabIndex = 4
         '
         'TxtDeregisterClientIDStatus
         '
@@ -2380,7 +2380,7 @@ Partial Class FrmVerwaltungTSE
         Me.InitializePanel.Controls.Add(Me.BtnResetOpenTransactions)
         Me.InitializePanel.Controls.Add(Me.TxtPerformSelfTestStatus)
         Me.InitializePanel.Controls.Add(Me.LblPerformSelfTest)
-        Me.InitializePanel.Controls.Add(Me.BtnUpdateTime)
+        Me.InitializePanel.Controls.Add(Me.BtnPerformSelfTest)
         Me.InitializePanel.Controls.Add(Me.TxtTSEInitializeStatus)
         Me.InitializePanel.Controls.Add(Me.LblTSEInitializeStatus)
         Me.InitializePanel.Controls.Add(Me.BtnInitialize)
@@ -2443,14 +2443,14 @@ Partial Class FrmVerwaltungTSE
         Me.LblPerformSelfTest.TabIndex = 26
         Me.LblPerformSelfTest.Text = "Status:"
         '
-        'BtnUpdateTime
+        'BtnPerformSelfTest
         '
-        Me.BtnUpdateTime.Location = New System.Drawing.Point(222, 3)
-        Me.BtnUpdateTime.Name = "BtnUpdateTime"
-        Me.BtnUpdateTime.Size = New System.Drawing.Size(212, 23)
-        Me.BtnUpdateTime.TabIndex = 13
-        Me.BtnUpdateTime.Text = "TSE Selbsttest durchführen"
-        Me.BtnUpdateTime.UseVisualStyleBackColor = True
+        Me.BtnPerformSelfTest.Location = New System.Drawing.Point(222, 3)
+        Me.BtnPerformSelfTest.Name = "BtnPerformSelfTest"
+        Me.BtnPerformSelfTest.Size = New System.Drawing.Size(212, 23)
+        Me.BtnPerformSelfTest.TabIndex = 13
+        Me.BtnPerformSelfTest.Text = "TSE Selbsttest durchführen"
+        Me.BtnPerformSelfTest.UseVisualStyleBackColor = True
         '
         'TxtTSEInitializeStatus
         '
@@ -2826,8 +2826,8 @@ Partial Class FrmVerwaltungTSE
         Me.ChangePasswordTimeAdminPanel.PerformLayout()
         Me.ChangePasswordAdminPanel.ResumeLayout(False)
         Me.ChangePasswordAdminPanel.PerformLayout()
-        Me.RegisterCIientIDPanel.ResumeLayout(False)
-        Me.RegisterCIientIDPanel.PerformLayout()
+        Me.RegisterClientIDPanel.ResumeLayout(False)
+        Me.RegisterClientIDPanel.PerformLayout()
         CType(Me.DgvClientID, System.ComponentModel.ISupportInitialize).EndInit()
         Me.DeInitializePanel.ResumeLayout(False)
         Me.DeInitializePanel.PerformLayout()

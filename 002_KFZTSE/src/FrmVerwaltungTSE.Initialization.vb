@@ -143,10 +143,7 @@ Partial Public Class FrmVerwaltungTSE
 
     End Sub
 
-    ''' <summary>
-    ''' This handler is wired to BtnUpdateTime.Click.
-    ''' </summary>
-    Private Sub BtnPerformSelfTest_Click(sender As Object, e As EventArgs) Handles BtnUpdateTime.Click
+    Private Sub BtnPerformSelfTest_Click(sender As Object, e As EventArgs) Handles BtnPerformSelfTest.Click
 
         Try
 

@@ -41,7 +41,7 @@ Partial Class FrmVerwaltungTSE
     Friend WithEvents LblPasswordAdminStatus As Label
     Friend WithEvents TxtPasswordTimeAdminStatus As TextBox
     Friend WithEvents LblPasswordTimeAdminStatus As Label
-    Friend WithEvents RegisterCIientIDPanel As Panel
+    Friend WithEvents RegisterClientIDPanel As Panel
     Friend WithEvents BtnRegisterClientID As Button
     Friend WithEvents DeInitializePanel As Panel
     Friend WithEvents TxtTSEDeinitializeStatus As TextBox

@@ -84,7 +84,7 @@ Partial Public Class FrmVerwaltungTSE
         MessageBox.Show("Das neue Passwort stimmt nicht mit der Wiederholung überein!", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
     End Sub
 
-    Private Sub TxtPasswordAdmin_LostFocus(sender As Object, e As EventArgs) Handles TxtOldPasswordAdmin.LostFocus
+    Private Sub TxtOldPasswordAdmin_LostFocus(sender As Object, e As EventArgs) Handles TxtOldPasswordAdmin.LostFocus
     End Sub
     ''' <summary>
     ''' Each field is rejected only if it is empty after Trim. Focus moves to the first failing
