@@ -360,7 +360,6 @@ Imports NLog.Targets
 
                 'XML Dokument laden
                 configXml.Load(execfg)
-                tseServer = Nothing
 
                 'TSE Konfiguration lesen: IP;Port;AdminPW;TimeAdminPW|Tage 
                 Select Case firma
