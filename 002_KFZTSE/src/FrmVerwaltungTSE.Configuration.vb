@@ -150,7 +150,7 @@ Partial Public Class FrmVerwaltungTSE
     Private Sub SetInitValue(firma As String, setString As String)
         Try
             Dim SepChar As Char() = {";"c}
-            Dim ipadr As String()
+            Dim settingFields As String()
             Dim tsesetting As TSESettings
             Dim i As Integer
 
@@ -161,21 +161,21 @@ Partial Public Class FrmVerwaltungTSE
             ' later field one place left. The expected order is address;port;admin password;time
             ' admin password;default client;registered clients. Fewer than six non-empty fields
             ' adds nothing for the site, and fields past the sixth are ignored.
-            ipadr = setString.Split((SepChar), StringSplitOptions.RemoveEmptyEntries)
-            If ipadr.Length > 5 Then
+            settingFields = setString.Split(SepChar, StringSplitOptions.RemoveEmptyEntries)
+            If settingFields.Length > 5 Then
                 tsesetting = New TSESettings
 
-                tsesetting.IPAdress = ipadr(0)
-                tsesetting.Port = ipadr(1)
-                tsesetting.AdminPW = ipadr(2)
-                tsesetting.TimeAdminPW = ipadr(3)
-                tsesetting.DefaultClient = ipadr(4)
-                tsesetting.RegisteredClients = ipadr(5)
+                tsesetting.IPAdress = settingFields(0)
+                tsesetting.Port = settingFields(1)
+                tsesetting.AdminPW = settingFields(2)
+                tsesetting.TimeAdminPW = settingFields(3)
+                tsesetting.DefaultClient = settingFields(4)
+                tsesetting.RegisteredClients = settingFields(5)
 
                 HashSettings.Add(firma, tsesetting)
 
-                DgvFirmen.Rows.Add(firma, ipadr(0), ipadr(1))
-                DgvTSEIP.Rows(i).SetValues(firma, ipadr(0), ipadr(1))
+                DgvFirmen.Rows.Add(firma, settingFields(0), settingFields(1))
+                DgvTSEIP.Rows(i).SetValues(firma, settingFields(0), settingFields(1))
             End If
             ' Filling the table at load must not count as an edit, because FormClosing saves
             ' whenever HasChanges is True.
@@ -251,64 +251,52 @@ Partial Public Class FrmVerwaltungTSE
                 xmlStream.Close()
                 xmldConfig.Load(execfg)
 
-                xmlnSection = Nothing
                 ' Each setting is optional. A missing node leaves the field at its previous value,
                 ' which matters when this runs again after saving.
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_1" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_1 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_2" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_2 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_3" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_3 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_4" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_4 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_5" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_5 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_6" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_6 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_7" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_7 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_8" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_8 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSERemoteFirma_9" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSERemoteFirma_9 = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSELogfileName" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSELogfileName = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSELogfileLayout" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     TSELogfileLayout = xmlnSection.InnerText
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSEEncrypted" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     ' Only "true" after trimming and ignoring case gives True. Any other text,
@@ -319,7 +307,6 @@ Partial Public Class FrmVerwaltungTSE
                         TSEIsEncrypted = False
                     End If
                 End If
-                xmlnSection = Nothing
                 xmlnSection = xmldConfig.DocumentElement.SelectSingleNode("/configuration/applicationSettings/KFZTSE.My.MySettings/setting[@name=" + Chr(34) + "TSEDevelopStick" + Chr(34) + "]/value")
                 If Not IsNothing(xmlnSection) Then
                     If xmlnSection.InnerText.ToLower.Trim = "true" Then
