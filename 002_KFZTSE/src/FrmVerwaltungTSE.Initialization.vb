@@ -25,10 +25,8 @@ Partial Public Class FrmVerwaltungTSE
             Dim PasswordByte() As Byte
             Dim JsonSettings As New Newtonsoft.Json.JsonSerializerSettings()
 
-            ' ASCIIEncoding.UTF8 resolves to the shared Encoding.UTF8, so non-ASCII characters are
-            ' UTF-8 encoded, not replaced. The trimmed password is sent as Base64: "abc" becomes
-            ' "YWJj".
-            PasswordByte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+            ' The trimmed password is sent as Base64 of its UTF-8 bytes: "abc" becomes "YWJj".
+            PasswordByte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
 
             JsonSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
             JsonSettings.Formatting = Formatting.None
@@ -97,7 +95,7 @@ Partial Public Class FrmVerwaltungTSE
             Dim JsonStringInitializeTSERequest As String
             Dim JsonStringInitializeTSEResponse As String
 
-            PasswordByte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+            PasswordByte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
 
             JsonSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
             JsonSettings.Formatting = Formatting.None
@@ -153,7 +151,7 @@ Partial Public Class FrmVerwaltungTSE
 
             Application.DoEvents()
 
-            Dim PasswordByte() As Byte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+            Dim PasswordByte() As Byte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
             Dim JsonSettings As New Newtonsoft.Json.JsonSerializerSettings()
             Dim JsonStringSetDefaultClientID As String
             Dim JsonStringPerformSelfTestRequest As String
@@ -228,7 +226,7 @@ Partial Public Class FrmVerwaltungTSE
             Dim JsonStringDeinitializeTSERequest As String
             Dim JsonStringDeinitializeTSEResponse As String
 
-            PasswordByte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+            PasswordByte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
 
             JsonSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
             JsonSettings.Formatting = Formatting.None
@@ -294,10 +292,10 @@ Partial Public Class FrmVerwaltungTSE
             AdminStatusCheckBox.Checked = True
             GetDeviceStatus()
 
-            ' testStartedTransactions is read only after GetDeviceStatus has run. Nothing is
+            ' openTransactionNumbers is read only after GetDeviceStatus has run. Nothing is
             ' reported as "null" with no open transactions. An empty array skips the loop and
             ' leaves the status red and empty.
-            If Not testStartedTransactions Is Nothing Then
+            If Not openTransactionNumbers Is Nothing Then
                 Cursor = Cursors.WaitCursor
 
                 Application.DoEvents()
@@ -317,7 +315,7 @@ Partial Public Class FrmVerwaltungTSE
 
                 JsonStringSetDefaultClientID = JsonConvert.SerializeObject(SetDefaultClientIDRequest, JsonSettings)
 
-                Dim PasswordByte() As Byte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordTimeAdmin.Text)
+                Dim PasswordByte() As Byte = Encoding.UTF8.GetBytes(TxtOldPasswordTimeAdmin.Text)
 
                 ' One request object is reused for all transactions, and only TransactionNumber
                 ' and Data change per pass. This password comes from TxtOldPasswordTimeAdmin and
@@ -329,7 +327,7 @@ Partial Public Class FrmVerwaltungTSE
                     .Password = System.Convert.ToBase64String(PasswordByte)
                 }
 
-                For Each TransactionNumber As Integer In testStartedTransactions
+                For Each TransactionNumber As Integer In openTransactionNumbers
                     FinishTransactionRequest.TransactionNumber = TransactionNumber
                     ' For transaction 42 this gives "-1, removing of open zombie transaction 42".
                     FinishTransactionRequest.Data = "-1, removing of open zombie transaction " & TransactionNumber.ToString
@@ -490,7 +488,7 @@ Partial Public Class FrmVerwaltungTSE
                         Dim PasswordByte() As Byte
                         Dim JsonSettings As New Newtonsoft.Json.JsonSerializerSettings()
 
-                        PasswordByte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+                        PasswordByte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
 
                         JsonSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
                         JsonSettings.Formatting = Formatting.None
@@ -660,7 +658,7 @@ Partial Public Class FrmVerwaltungTSE
             Dim PasswordByte() As Byte
             Dim JsonSettings As New Newtonsoft.Json.JsonSerializerSettings()
 
-            PasswordByte = System.Text.ASCIIEncoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
+            PasswordByte = Encoding.UTF8.GetBytes(TxtOldPasswordAdmin.Text.Trim())
 
             JsonSettings.StringEscapeHandling = StringEscapeHandling.EscapeHtml
             JsonSettings.Formatting = Formatting.None
