@@ -248,7 +248,6 @@ Partial Public Class FrmVerwaltungTSE
                                jsonMessage As String, clientIDMessage As String, jsonCommand As String) As String
         Dim retMsg As String = ""
         Dim recMsg As String = ""
-        Dim receiveBuff(4096) As Byte
         Dim lineSeparatorCRLF() As Char = {ControlChars.Cr, ControlChars.Lf}
         Dim lineSeparatorLF() As Char = {ControlChars.Lf}
         Dim inExport As Boolean = False
@@ -556,7 +555,7 @@ Partial Public Class FrmVerwaltungTSE
                 serialRequest = JsonConvert.SerializeObject(infoRequest, settings)
             End If
 
-            testStartedTransactions = Nothing
+            openTransactionNumbers = Nothing
             Dim serialResponse As String = SendReceive.SendReceiveTSE(TSEIPAddress, TSEPort, serialRequest, "", "GetDeviceStatus")
             If serialResponse.Trim <> "" Then
                 settings.Formatting = Formatting.Indented
@@ -571,7 +570,7 @@ Partial Public Class FrmVerwaltungTSE
 
                 If ret.StartedTransactions IsNot Nothing AndAlso
                         ret.StartedTransactions.Length > 0 Then
-                    testStartedTransactions = ret.StartedTransactions.Transactions
+                    openTransactionNumbers = ret.StartedTransactions.Transactions
                 End If
 
                 SetFieldsInPanel(DeviceStatusPanel)

@@ -243,8 +243,8 @@ Public Class TSESettings
 End Class
 
 ''' <summary>
-''' Untyped table of device settings keyed by IP address, so entries must be cast to TSESettings.
-''' HasChanges is set by the form whenever a stored password is updated.
+''' Untyped table of device settings keyed by company number ("1" to "9"), so entries must be cast
+''' to TSESettings. HasChanges is set by the form whenever a stored setting is changed.
 ''' </summary>
 Public Class SettingsHashtable
     Inherits Hashtable

@@ -207,16 +207,16 @@ Partial Public Class FrmVerwaltungTSE
                             End If
                             ' HasChanges marks the table so the pending change is written on save.
                             HashSettings.HasChanges = True
-                            Dim Add As Boolean = False
+                            Dim rowFound As Boolean = False
                             ' DgvFirmen mirrors the table. Matching rows are overwritten, and a
                             ' row is added only if none matches.
                             For infr As Integer = 0 To DgvFirmen.Rows.Count - 1
                                 If DgvFirmen(0, infr).Value = Firma Then
                                     DgvFirmen.Rows(infr).SetValues(Firma, IP, Port)
-                                    Add = True
+                                    rowFound = True
                                 End If
                             Next
-                            If Not Add Then
+                            If Not rowFound Then
                                 DgvFirmen.Rows.Add(Firma, IP, Port)
                             End If
                         End If

@@ -45,7 +45,7 @@ Partial Public Class FrmVerwaltungTSE
     Private ExportRetMessage As String
     Private ExportDeleteRetMessage As String
     ''' <summary>
-    ''' This array is Nothing until it is sized or assigned, the same as benu.
+    ''' The numbers of the device's started transactions; Nothing until GetDeviceStatus reports some.
     ''' </summary>
-    Private testStartedTransactions() As Integer
+    Private openTransactionNumbers() As Integer
 End Class
